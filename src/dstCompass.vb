@@ -1,0 +1,2 @@
+Partial Class dstCompass
+End Class
