@@ -270,6 +270,28 @@ Public Class clsTCPIP
                     threadListen.Abort()
                     threadListen = Nothing
 
+                Case "Serialコマンド用ポートを開く"
+                    cmds(0) = "Serial.open"
+                    rtn = clsSerial.run(cmds, cmdText)
+
+                Case "Serialコマンド用ポートを閉じる"
+                    rtn = clsSerial.run(New String() {"Serial.close"}, cmdText)
+
+                Case "Serialコマンド待機", "wait_serial_command"
+                    tcpFlag = False
+                    threadSerialListen = New Threading.Thread(AddressOf serialListen)
+                    threadSerialListen.Start()
+                    While (Not tcpFlag And Not clsParent.stopFlag)
+                        Application.DoEvents()
+                    End While
+
+                    clsParent.setValue(cmds(1).Replace("(", "").Replace(")", ""), tcpcmd)
+                    If tcpFlag Then rtn = tcpResult
+                    If clsParent.stopFlag Then rtn = "× - " & "コマンド待機を中断しました"
+
+                    threadSerialListen.Abort()
+                    threadSerialListen = Nothing
+
                 Case "ファイル送信", "send_file"
                     tcpFlag = False
                     ip = cmds(1)
@@ -358,6 +380,23 @@ Public Class clsTCPIP
             tcpResult = "× - " & ex.Message
             tcpFlag = True
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' Waits for one line on clsSerial's port, as tcpListen waits for one TCP command.
+    ''' </summary>
+    Public Sub serialListen()
+        Do
+            Try
+                tcpcmd = clsSerial.port1.ReadLine()
+                tcpResult = "○ - " & "受信を完了しました" & " [" & tcpcmd & "]"
+                tcpFlag = True
+            Catch ex As TimeoutException
+            Catch ex As Exception
+                tcpResult = "× - " & ex.Message
+                tcpFlag = True
+            End Try
+        Loop Until tcpFlag
     End Sub
 
     Public Sub tcpFileSend()

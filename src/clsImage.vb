@@ -78,7 +78,7 @@ Public Class clsImage
                     Throw New Exception("型が見つかりません")
             End Select
             Select Case cmds(0)
-                Case "クリップボードの画像を保存", "saveimagefromclipboard"
+                Case "クリップボードの画像を保存", "save_image_from_clipboard"
                     Dim ido = Clipboard.GetDataObject
                     ' With no bitmap on the clipboard nothing is written and no error is raised.
                     If ido.GetDataPresent(DataFormats.Bitmap) Then

@@ -6,7 +6,7 @@ Imports System.Text
 Public Class clsRS232Cv2 : Implements IDisposable
 
     Private clsParent As clsTBasic
-    Dim port1 As IO.Ports.SerialPort
+    Friend port1 As IO.Ports.SerialPort
 
     Sub New(ByVal clsParent As clsTBasic)
         Me.clsParent = clsParent

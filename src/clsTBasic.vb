@@ -66,10 +66,9 @@ Public Class clsTBasic
         ' its binding sources.
         Me.frmParent = frmParent
         '計算式を評価するためのスクリプトコントロールの準備
-        t = Type.GetTypeFromProgID("MSScriptControl.ScriptControl")
-        ' If the ProgID is not registered, GetTypeFromProgID returns Nothing and CreateInstance
-        ' throws, so construction fails.
-        obj = Activator.CreateInstance(t)
+        ' If no class answers the ProgID, CreateObject throws, so construction fails.
+        obj = CreateObject("MSScriptControl.ScriptControl")
+        t = obj.GetType()
         t.InvokeMember("Language", BindingFlags.SetProperty, Nothing, obj, New Object() {"vbscript"})
 
         'マルチスレッドタイマーの計測分解能の変更
@@ -153,6 +152,8 @@ Public Class clsTBasic
                 If strHairetu(0) = "計算" Or strHairetu(0) = "calculation" Or strHairetu(0) = "■条件付き呼び出し" Or strHairetu(0) = "call_if" Then
                     '計算の場合は、空白が複数含まれている場合を考慮し、文字のみを抽出する
                     strCode = strCode.Replace(vbTab, " ") '既存のタブコードもスペースとする
+                    ' The keyword and the target are set aside, so a target such as "($x)" gets no spaces.
+                    strCode = Mid(strCode, (strHairetu(0) + " " + strHairetu(1)).Length + 1)
                     ' Each operator and "$" gets a space in front, so a tag ends where an operator
                     ' begins: "$a+$b*2" splits into "$a", "+", "$b", "*2".
                     Dim strCharacter() As String = "$ + - / * ( ) ^".Split(" ")
@@ -164,6 +165,7 @@ Public Class clsTBasic
                     For j = 1 To 10
                         strCode = strCode.Replace("  ", " ")
                     Next
+                    strCode = strHairetu(0) + " " + strHairetu(1) + strCode
                     calcString = strHairetu(0) + " " + strHairetu(1)
                     strHairetu = strCode.Split(" ")
                     strCode = Trim(strCode.Replace(calcString, ""))
@@ -800,6 +802,8 @@ Public Class clsTBasic
         Me.frmParent.bndTblMaster3.Filter = "bunrui = 'val' AND title = '" & title & "'"
         Me.frmParent.txtTitle3.Text = title
         Me.frmParent.txtDetail3.Text = value
+        Me.frmParent.txtTitle3.DataBindings("Text").WriteValue()
+        Me.frmParent.txtDetail3.DataBindings("Text").WriteValue()
         Me.frmParent.bndTblMaster3.EndEdit()
     End Sub
 

@@ -505,7 +505,6 @@ Partial Class frmMenu
         Me.bndTblMaster2.DataMember = "tblMaster"
         Me.bndTblMaster2.DataSource = Me.dstCompass
         Me.bndTblMaster2.Filter = ""
-        Me.bndTblMaster2.Sort = "MasterKey"
         '
         'txtY2
         '
@@ -835,6 +834,7 @@ Partial Class frmMenu
         CType(Me.bndTblMaster3, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.DataGridView1, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.bndTblMaster2, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.bndTblMaster2.Sort = "masterkey"
         CType(Me.grdContents, System.ComponentModel.ISupportInitialize).EndInit()
         Me.SplitContainer1.Panel1.ResumeLayout(False)
         Me.SplitContainer1.Panel2.ResumeLayout(False)
