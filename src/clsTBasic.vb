@@ -802,8 +802,8 @@ Public Class clsTBasic
         Me.frmParent.bndTblMaster3.Filter = "bunrui = 'val' AND title = '" & title & "'"
         Me.frmParent.txtTitle3.Text = title
         Me.frmParent.txtDetail3.Text = value
-        Me.frmParent.txtTitle3.DataBindings("Text").WriteValue()
         Me.frmParent.txtDetail3.DataBindings("Text").WriteValue()
+        Me.frmParent.txtTitle3.DataBindings("Text").WriteValue()
         Me.frmParent.bndTblMaster3.EndEdit()
     End Sub
 

@@ -41,11 +41,13 @@ Public Class frmCompass
         Me.ShowInTaskbar = False
         Me.Opacity = 0
         Me.Size = New Size(1, 1)
+        Me.StartPosition = FormStartPosition.Manual
+        Me.Location = New Point(-100, -100)
         Dim db As String = Path.Combine(Path.GetDirectoryName(GetType(frmCompass).Assembly.Location), "compass.db")
         cn = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & db)
     End Sub
 
-    Private Sub frmCompass_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
+    Private Sub frmCompass_Shown(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Shown
         ReadCompass()
         runCompass()
         Me.Close()
@@ -89,9 +91,7 @@ Public Class frmCompass
                     If m.Success Then
                         title = m.Groups(1).Value
                         insertRow(tr, i + 1, titleBunrui, title, m.Groups(2).Value, line)
-                    ElseIf title Is Nothing Then
-                        insertRow(tr, i + 1, "setting", "", line, line)
-                    Else
+                    ElseIf title IsNot Nothing Then
                         If line.StartsWith("'") Then
                             insertRow(tr, i + 1, "comment", title, line, line)
                         Else
@@ -148,6 +148,8 @@ Public Class frmCompass
     Public Sub runCompass()
         Dim target As String = If(getCompassValue("モード") = "目次", "menu", "TBasic")
         Using m As New frmMenu(Me, target, compassTitle)
+            ' frmMenu's Load places itself; Mono centres a CenterScreen form after Load, .NET before it.
+            If getCompassValue("表示位置") <> "" Or getCompassValue("display_position") <> "" Then m.StartPosition = FormStartPosition.Manual
             m.ShowDialog()
         End Using
     End Sub

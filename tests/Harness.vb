@@ -1,0 +1,104 @@
+Imports System.Runtime.ExceptionServices
+Imports System.Text
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Runs a compass.txt as the program does: frmCompass is shown, reads it into the database and
+''' shows frmMenu (whose clsTBasic runs 初期設定); the test's body then runs inside frmMenu, and
+''' frmMenu is closed after it.
+''' </summary>
+Friend Class Harness
+    Implements IDisposable
+
+    Public ReadOnly dir As String = Path.Combine(Path.GetTempPath(), "compass-test-" & Guid.NewGuid().ToString("N"))
+    Public compass As frmCompass
+    Public menu As frmMenu
+
+    Public Sub New(ByVal text As String)
+        Directory.CreateDirectory(dir)
+        WriteCompass(text)
+    End Sub
+
+    Public Sub WriteCompass(ByVal text As String)
+        File.WriteAllText(Path.Combine(dir, "compass.txt"), text, Encoding.GetEncoding("shift_jis"))
+    End Sub
+
+    Public Sub Start(ByVal body As Action)
+        Dim failure As Exception = Nothing
+        compass = New frmCompass(Path.Combine(dir, "compass.txt"), "test")
+        WhenShown(Function(f) TypeOf f Is frmMenu,
+                  Sub(f)
+                      menu = DirectCast(f, frmMenu)
+                      Try
+                          body()
+                      Catch ex As Exception
+                          failure = ex
+                      End Try
+                      If Not menu.IsDisposed Then menu.Close()
+                  End Sub)
+        compass.ShowDialog()
+        If failure IsNot Nothing Then ExceptionDispatchInfo.Capture(failure).Throw()
+    End Sub
+
+    ''' <summary>Selects the title in the list and presses 実行.</summary>
+    Public Sub RunTitle(ByVal title As String)
+        menu.bndTblMaster.Position = menu.bndTblMaster.Find("title", title)
+        menu.btnOpen.PerformClick()
+    End Sub
+
+    Public Function Value(ByVal name As String) As String
+        Return CStr(menu.dstCompass.tblMaster.Select("bunrui = 'val' AND title = '" & name & "'")(0)("detail"))
+    End Function
+
+    Public ReadOnly Property Messages As String()
+        Get
+            Return menu.frmChild.lstMessage.Items.Cast(Of Object).Select(Function(o) CStr(o)).ToArray()
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Runs answer on the first visible form that matches, once, from a timer: for the modal
+    ''' dialogs that the program shows.
+    ''' </summary>
+    Public Shared Sub WhenShown(ByVal match As Func(Of Form, Boolean), ByVal answer As Action(Of Form))
+        Dim timer As New Timer With {.Interval = 100}
+        AddHandler timer.Tick, Sub()
+                                   For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
+                                       If f.Visible AndAlso match(f) Then
+                                           timer.Stop()
+                                           answer(f)
+                                           Exit For
+                                       End If
+                                   Next
+                               End Sub
+        timer.Start()
+    End Sub
+
+    ''' <summary>The text of a MsgBox (Mono's MessageBox form).</summary>
+    Public Shared Function MessageText(ByVal f As Form) As String
+        Dim field = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Return If(field Is Nothing, Nothing, CStr(field.GetValue(f)))
+    End Function
+
+    Public Shared Function IsMessageBox(ByVal f As Form) As Boolean
+        Return f.GetType().Name = "MessageBoxForm"
+    End Function
+
+    ''' <summary>Waits while the program's message loop runs.</summary>
+    Public Shared Sub Pump(ByVal milliseconds As Integer)
+        Dim sw = Diagnostics.Stopwatch.StartNew()
+        While sw.ElapsedMilliseconds < milliseconds
+            Application.DoEvents()
+            Threading.Thread.Sleep(5)
+        End While
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If compass IsNot Nothing Then compass.Dispose()
+        Try
+            Directory.Delete(dir, True)
+        Catch ex As IOException
+        End Try
+    End Sub
+End Class
