@@ -84,6 +84,7 @@ Public Class clsRecordForm
                         clsParent.frmParent.frmChild.lstResults.Items.Add(tmp)     '記録
                         clsParent.frmParent.bndTblMaster3.MoveNext()       '次へ  
                     Next
+                    clsParent.frmParent.bndTblMaster3.MoveFirst()
 
                     strOutMsg = "○ - 成功 " & cmds(0)
 

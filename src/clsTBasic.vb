@@ -96,7 +96,9 @@ Public Class clsTBasic
         Dim j As Integer                '作業用
         Dim calcString As String = ""   '計算のみの文字列(先頭に「計算」をつけている)
 
-        ' Only code rows of this title with non-empty detail are run, in masterID order.
+        ' Only code rows of this title with non-empty detail are run, in masterID order. The first
+        ' row is made current before filtering: Mono keeps a position past the end of fewer rows.
+        Me.frmParent.bndTblMaster2.MoveFirst()
         Me.frmParent.bndTblMaster2.Filter = "bunrui = 'code' AND title = '" & title & "' AND detail <> ''"
         Me.frmParent.bndTblMaster2.Sort = "masterID"
         Me.frmParent.bndTblMaster2.MoveFirst()
@@ -296,6 +298,7 @@ Public Class clsTBasic
                         Dim temporaryPosition As Integer = Me.frmParent.bndTblMaster2.Position
                         '繰り返し処理が終了後、以前の行に戻った時に現在行が見つかるようにフィルタをかけなおす
                         loopSubRoutine(strHairetu(1), CInt(strHairetu(2)), CInt(strHairetu(3)), title)
+                        Me.frmParent.bndTblMaster2.MoveFirst()
                         Me.frmParent.bndTblMaster2.Filter = "bunrui = 'code' AND title = '" & title & "' AND detail <> ''"
                         Me.frmParent.bndTblMaster2.Position = temporaryPosition
 
@@ -819,6 +822,7 @@ Public Class clsTBasic
 
         run(subTitle)
 
+        Me.frmParent.bndTblMaster2.MoveFirst()
         Me.frmParent.bndTblMaster2.Filter = "bunrui = 'code' AND title = '" & Me.arrayTitle.Item(Me.arrayTitle.Count - 1) & "' AND detail <> ''"
         Me.frmParent.bndTblMaster2.Position = CInt(Me.arrayPosition.Item(Me.arrayPosition.Count - 1))
 

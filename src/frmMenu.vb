@@ -574,6 +574,7 @@ Public Class frmMenu
     End Sub
 
     Private Sub txtTitle_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtTitle.TextChanged
+        bndTblMaster2.MoveFirst()
         bndTblMaster2.Filter = "title = '" & txtTitle.Text().Replace("'", "''") & "' AND bunrui <> 'comment'"
         bndTblMaster2.MoveFirst()
     End Sub
@@ -617,6 +618,7 @@ Public Class frmMenu
                 txt &= txtExternal3.Text & vbCrLf
                 bndTblMaster3.MoveNext()
             Next
+            bndTblMaster3.MoveFirst()
 
             Using m As New frmDialogInputText(txt, True, True, False)
                 m.Size = New Point(800, 400)

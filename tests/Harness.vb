@@ -20,6 +20,11 @@ Friend Class Harness
         WriteCompass(text)
     End Sub
 
+    ''' <summary>A compass.txt in program mode: the lines, joined.</summary>
+    Public Shared Function Program(ByVal ParamArray lines() As String) As String
+        Return "モード プログラム" & vbCrLf & String.Join(vbCrLf, lines) & vbCrLf
+    End Function
+
     Public Sub WriteCompass(ByVal text As String)
         File.WriteAllText(Path.Combine(dir, "compass.txt"), text, Encoding.GetEncoding("shift_jis"))
     End Sub
