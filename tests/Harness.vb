@@ -80,6 +80,13 @@ Friend Class Harness
         timer.Start()
     End Sub
 
+    ''' <summary>Types text into a dialog's text box and presses its OK button.</summary>
+    Public Shared Sub Answer(ByVal f As Form, ByVal text As String)
+        Dim controls = f.Controls.Cast(Of Control)()
+        controls.OfType(Of TextBox)().First().Text = text
+        controls.OfType(Of Button)().First(Function(b) b.Text = "OK").PerformClick()
+    End Sub
+
     ''' <summary>The text of a MsgBox (Mono's MessageBox form).</summary>
     Public Shared Function MessageText(ByVal f As Form) As String
         Dim field = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
