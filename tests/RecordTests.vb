@@ -19,7 +19,7 @@ Public Class RecordTests
                         child.lstResults.Items.Add("x")
                         child.btnClear.PerformClick()
                         Assert.Equal(0, child.lstResults.Items.Count)
-                        child.Close()
+                        child.btnClose.PerformClick()
                         Assert.False(child.Visible)
                         Assert.False(child.IsDisposed)
                     End Sub)
