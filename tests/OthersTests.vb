@@ -1,0 +1,58 @@
+Imports System.Net
+Imports System.Text.RegularExpressions
+
+''' <summary>clsOthers and clsImage: time, random, clipboard, the screen region, screen region, download.</summary>
+Public Class OthersTests
+
+    <Fact>
+    Public Sub TimeRandomAndClipboardTextAndAnEmptyClipboardStops()
+        Using h As New Harness(Harness.Program("[t]", "gettime ($g)", "ランダム値取得 ($r)", "save_to_clipboard copied", "クリップボードから取得 ($c)",
+                                               "[empty]", "get_from_clipboard ($e)", "計算 ($after) 1"))
+            h.Start(Sub()
+                        h.RunTitle("t")
+                        Assert.Matches("^\d{8}_\d{6}$", h.Value("$g"))
+                        Assert.InRange(CDbl(h.Value("$r")), 0.0, 0.999)
+                        Assert.Equal("copied", h.Value("$c"))
+                        Clipboard.Clear()
+                        h.RunTitle("empty")
+                        Assert.Equal("", h.Value("$after"))
+                    End Sub)
+        End Using
+    End Sub
+
+    ' Mono's clipboard takes an image but gives none back, so save_image_from_clipboard has no test here.
+    <Fact>
+    Public Sub ScreenRegionGoesToTheClipboard()
+        Using h As New Harness(Harness.Program("[t]", "デスクトップの一部をクリップボードに保存 20 10 0 0"))
+            h.Start(Sub()
+                        Clipboard.Clear()
+                        Assert.False(Clipboard.ContainsImage())
+                        h.RunTitle("t")
+                        Assert.True(Clipboard.ContainsImage())
+                    End Sub)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DownloadSavesTheFileThatTheServerSends()
+        Dim listener As New HttpListener()
+        Dim port As Integer = New Random().Next(20000, 40000)
+        listener.Prefixes.Add("http://127.0.0.1:" & port & "/")
+        listener.Start()
+        listener.BeginGetContext(Sub(ar)
+                                     Dim ctx = listener.EndGetContext(ar)
+                                     Dim body = System.Text.Encoding.UTF8.GetBytes("served " & ctx.Request.Url.AbsolutePath)
+                                     ctx.Response.OutputStream.Write(body, 0, body.Length)
+                                     ctx.Response.Close()
+                                 End Sub, Nothing)
+        Using h As New Harness("")
+            h.WriteCompass(Harness.Program("[t]", "download http://127.0.0.1:" & port & "/file.txt " & Path.Combine(h.dir, "dl.txt")))
+            h.Start(Sub()
+                        h.RunTitle("t")
+                        Assert.Equal("served /file.txt", File.ReadAllText(Path.Combine(h.dir, "dl.txt")))
+                    End Sub)
+        End Using
+        listener.Stop()
+    End Sub
+
+End Class
