@@ -55,6 +55,9 @@ Public Class clsAPI
                 Application.DoEvents()
         End Select
         If keys <> "" Then
+            ' The click reaches the window through the window system; let it take the focus first.
+            Threading.Thread.Sleep(100)
+            Application.DoEvents()
             SendKeys.SendWait(keys)
         End If
     End Sub

@@ -6,11 +6,16 @@ Imports System.Threading.Tasks
 ''' <summary>clsTCPIP against peers on 127.0.0.1.</summary>
 Public Class TcpTests
 
-    Private Shared Function FreePort() As Integer
-        Dim l As New TcpListener(IPAddress.Loopback, 0)
-        l.Start()
-        FreePort = DirectCast(l.LocalEndpoint, IPEndPoint).Port
-        l.Stop()
+    ''' <summary>Ports that no one listens on.</summary>
+    Private Shared Function FreePorts(ByVal count As Integer) As Integer()
+        Dim listeners = Enumerable.Range(0, count).Select(Function(i) New TcpListener(IPAddress.Loopback, 0)).ToArray()
+        For Each l In listeners
+            l.Start()
+        Next
+        FreePorts = listeners.Select(Function(l) DirectCast(l.LocalEndpoint, IPEndPoint).Port).ToArray()
+        For Each l In listeners
+            l.Stop()
+        Next
     End Function
 
     ''' <summary>Accepts one connection and gives what it sent until it closed.</summary>
@@ -48,7 +53,7 @@ Public Class TcpTests
 
     <Fact>
     Public Sub CommandsReachThePeerAndStoreWhatItSends()
-        Dim p = Enumerable.Range(0, 7).Select(Function(i) FreePort()).Distinct().ToArray()
+        Dim p = FreePorts(7)
         Using h As New Harness(Harness.Program("[t]", "send_command 127.0.0.1 " & p(0) & " hello(CR)", "日本語送信 127.0.0.1 " & p(1) & " 日本語",
                                                "トリガ送信 127.0.0.1 " & p(2), "set_loopback", "wait_trigger " & p(3), "端末間の通信をする",
                                                "set_command_length 4", "wait_command ($cmd) " & p(4), "read_command ($rc) 127.0.0.1 " & p(5),
@@ -70,7 +75,7 @@ Public Class TcpTests
 
     <Fact>
     Public Sub AFileSentIsReceivedBackWhole()
-        Dim p = {FreePort(), FreePort() + 1}
+        Dim p = FreePorts(2)
         Using h As New Harness("")
             Dim data = Enumerable.Range(0, 5000).Select(Function(i) CByte(i Mod 251)).ToArray()
             File.WriteAllBytes(Path.Combine(h.dir, "in.bin"), data)
