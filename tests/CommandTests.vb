@@ -3,11 +3,12 @@ Public Class CommandTests
 
     <Fact>
     Public Sub ExecuteStartsAProgramAndTheWaitingFormsLogOrStoreItsOutput()
-        Using h As New Harness(Harness.Program("[t]", "実行 /bin/sh mk.sh started", "最小化で実行 /bin/sh mk.sh minimized",
-                                               "実行待機 /bin/echo waited", "実行待機して結果を取得 ($out) /bin/echo got it"))
+        Using h As New Harness("")
+            Dim script = Path.Combine(h.dir, "mk.sh")
+            File.WriteAllText(script, "touch ""$1""" & vbLf)
+            h.WriteCompass(Harness.Program("[t]", "実行 /bin/sh " & script & " " & h.dir & "/started", "最小化で実行 /bin/sh " & script & " " & h.dir & "/minimized",
+                                           "実行待機 /bin/echo waited", "実行待機して結果を取得 ($out) /bin/echo got it"))
             h.Start(Sub()
-                        Directory.SetCurrentDirectory(h.dir)
-                        File.WriteAllText("mk.sh", "touch ""$1""" & vbLf)
                         h.RunTitle("t")
                         Assert.Contains("waited" & vbLf, h.Messages)
                         Assert.Equal("got it" & vbLf, h.Value("$out"))
