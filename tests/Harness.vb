@@ -97,6 +97,30 @@ Friend Class Harness
         Return f.GetType().Name = "MessageBoxForm"
     End Function
 
+    ''' <summary>Presses frmMenu's stop button once, after the given time, from a timer.</summary>
+    Public Sub PressStopAfter(ByVal milliseconds As Integer)
+        Dim stopper As New Timer With {.Interval = milliseconds}
+        AddHandler stopper.Tick, Sub()
+                                     stopper.Stop()
+                                     menu.btnStop.PerformClick()
+                                 End Sub
+        stopper.Start()
+    End Sub
+
+    ''' <summary>An HTTP server on 127.0.0.1 that answers one request with reply(path); its address ends in "/".</summary>
+    Public Shared Function ServeOnce(ByVal reply As Func(Of String, String)) As Net.HttpListener
+        Dim listener As New Net.HttpListener()
+        listener.Prefixes.Add("http://127.0.0.1:" & New Random().Next(20000, 40000) & "/")
+        listener.Start()
+        listener.BeginGetContext(Sub(ar)
+                                     Dim ctx = listener.EndGetContext(ar)
+                                     Dim body = Encoding.UTF8.GetBytes(reply(ctx.Request.Url.AbsolutePath))
+                                     ctx.Response.OutputStream.Write(body, 0, body.Length)
+                                     ctx.Response.Close()
+                                 End Sub, Nothing)
+        Return listener
+    End Function
+
     ''' <summary>Waits while the program's message loop runs.</summary>
     Public Shared Sub Pump(ByVal milliseconds As Integer)
         Dim sw = Diagnostics.Stopwatch.StartNew()

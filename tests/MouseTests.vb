@@ -89,12 +89,7 @@ Public Class MouseTests
         Using h As New Harness(Harness.Program("[t]", "wait_click", "[u]", "マウスイベント待機"))
             h.Start(Sub()
                         For Each title In {"t", "u"}
-                            Dim stopper As New Timer With {.Interval = 300}
-                            AddHandler stopper.Tick, Sub()
-                                                         stopper.Stop()
-                                                         h.menu.btnStop.PerformClick()
-                                                     End Sub
-                            stopper.Start()
+                            h.PressStopAfter(300)
                             Dim sw = Diagnostics.Stopwatch.StartNew()
                             h.RunTitle(title)
                             Assert.InRange(sw.ElapsedMilliseconds, 250, 3000)

@@ -1,7 +1,4 @@
-Imports System.Net
-Imports System.Text.RegularExpressions
-
-''' <summary>clsOthers and clsImage: time, random, clipboard, the screen region, screen region, download.</summary>
+''' <summary>clsOthers and clsImage: time, random, clipboard, the screen region, download.</summary>
 Public Class OthersTests
 
     <Fact>
@@ -35,18 +32,9 @@ Public Class OthersTests
 
     <Fact>
     Public Sub DownloadSavesTheFileThatTheServerSends()
-        Dim listener As New HttpListener()
-        Dim port As Integer = New Random().Next(20000, 40000)
-        listener.Prefixes.Add("http://127.0.0.1:" & port & "/")
-        listener.Start()
-        listener.BeginGetContext(Sub(ar)
-                                     Dim ctx = listener.EndGetContext(ar)
-                                     Dim body = System.Text.Encoding.UTF8.GetBytes("served " & ctx.Request.Url.AbsolutePath)
-                                     ctx.Response.OutputStream.Write(body, 0, body.Length)
-                                     ctx.Response.Close()
-                                 End Sub, Nothing)
+        Dim listener = Harness.ServeOnce(Function(path) "served " & path)
         Using h As New Harness("")
-            h.WriteCompass(Harness.Program("[t]", "download http://127.0.0.1:" & port & "/file.txt " & Path.Combine(h.dir, "dl.txt")))
+            h.WriteCompass(Harness.Program("[t]", "download " & listener.Prefixes.First() & "file.txt " & Path.Combine(h.dir, "dl.txt")))
             h.Start(Sub()
                         h.RunTitle("t")
                         Assert.Equal("served /file.txt", File.ReadAllText(Path.Combine(h.dir, "dl.txt")))

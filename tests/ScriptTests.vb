@@ -53,12 +53,7 @@ Public Class ScriptTests
                         Dim sw = Stopwatch.StartNew()
                         h.RunTitle("short")
                         Assert.InRange(sw.ElapsedMilliseconds, 300, 2000)
-                        Dim stopper As New Timer With {.Interval = 300}
-                        AddHandler stopper.Tick, Sub()
-                                                     stopper.Stop()
-                                                     h.menu.btnStop.PerformClick()
-                                                 End Sub
-                        stopper.Start()
+                        h.PressStopAfter(300)
                         sw.Restart()
                         h.RunTitle("long")
                         Assert.InRange(sw.ElapsedMilliseconds, 200, 3000)

@@ -1,5 +1,3 @@
-Imports System.Net
-
 ''' <summary>frmDialogUpgrade (最新版に更新する): the new exe replaces the old one, which is kept.</summary>
 Public Class UpgradeTests
 
@@ -14,16 +12,7 @@ Public Class UpgradeTests
 
     <Fact>
     Public Sub UpdateFromAFileAndFromAnHttpUrlKeepsTheOldExe()
-        Dim listener As New HttpListener()
-        Dim port As Integer = New Random().Next(20000, 40000)
-        listener.Prefixes.Add("http://127.0.0.1:" & port & "/")
-        listener.Start()
-        listener.BeginGetContext(Sub(ar)
-                                     Dim ctx = listener.EndGetContext(ar)
-                                     Dim body = System.Text.Encoding.ASCII.GetBytes("from http")
-                                     ctx.Response.OutputStream.Write(body, 0, body.Length)
-                                     ctx.Response.Close()
-                                 End Sub, Nothing)
+        Dim listener = Harness.ServeOnce(Function(path) "from http")
         Using h As New Harness(Harness.Program("[t]"))
             Dim exe = Path.Combine(h.dir, "ActiveCompass.exe"), prev = Path.Combine(h.dir, "ActiveCompass_prev.exe")
             File.WriteAllText(exe, "old")
@@ -37,7 +26,7 @@ Public Class UpgradeTests
                                               upgrade.btnLocal.PerformClick()
                                               Assert.Equal("from file|old", File.ReadAllText(exe) & "|" & File.ReadAllText(prev))
                                               AnswerOkThenNo()
-                                              upgrade.txtHTTP.Text = "http://127.0.0.1:" & port & "/app.exe"
+                                              upgrade.txtHTTP.Text = listener.Prefixes.First() & "app.exe"
                                               upgrade.btnHTTP.PerformClick()
                                               upgrade.Close()
                                           End Sub)
