@@ -155,7 +155,8 @@ Public Class clsTBasic
                     '計算の場合は、空白が複数含まれている場合を考慮し、文字のみを抽出する
                     strCode = strCode.Replace(vbTab, " ") '既存のタブコードもスペースとする
                     ' The keyword and the target are set aside, so a target such as "($x)" gets no spaces.
-                    strCode = Mid(strCode, (strHairetu(0) + " " + strHairetu(1)).Length + 1)
+                    calcString = strHairetu(0) + " " + strHairetu(1)
+                    strCode = Mid(strCode, calcString.Length + 1)
                     ' Each operator and "$" gets a space in front, so a tag ends where an operator
                     ' begins: "$a+$b*2" splits into "$a", "+", "$b", "*2".
                     Dim strCharacter() As String = "$ + - / * ( ) ^".Split(" ")
@@ -167,8 +168,7 @@ Public Class clsTBasic
                     For j = 1 To 10
                         strCode = strCode.Replace("  ", " ")
                     Next
-                    strCode = strHairetu(0) + " " + strHairetu(1) + strCode
-                    calcString = strHairetu(0) + " " + strHairetu(1)
+                    strCode = calcString + strCode
                     strHairetu = strCode.Split(" ")
                     strCode = Trim(strCode.Replace(calcString, ""))
                     strCode_para = Trim(strCode_para.Replace(calcString, ""))
