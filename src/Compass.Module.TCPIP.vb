@@ -163,6 +163,7 @@ Public Class clsTCPIP
                 Case "コマンド待機", "wait_command"
                     Dim str = cmds(2)
                     tcpFlag = False
+                    tcpcmd = ""
 
                     If (tcp_localTCP_Flag) Then
                         server = New TcpListener(IPAddress.Loopback, str)
@@ -195,6 +196,7 @@ Public Class clsTCPIP
 
                 Case "コマンド受信", "read_command"
                     tcpFlag = False
+                    tcpcmd = ""
                     ip = cmds(2)
                     port = cmds(3)
                     triggerFlag = False
@@ -215,6 +217,7 @@ Public Class clsTCPIP
 
                 Case "データ受信", "read_data"
                     tcpFlag = False
+                    tcpcmd = ""
                     ip = cmds(2)
                     port = cmds(3)
 
@@ -374,8 +377,8 @@ Public Class clsTCPIP
             tcpcmd = resMsg.TrimEnd(ControlChars.Lf)
 
             tcpResult = "○ - " & "ファイルの受信を完了しました"
-            tcpFlag = True
             client.Close()
+            tcpFlag = True
         Catch ex As Exception
             tcpResult = "× - " & ex.Message
             tcpFlag = True
@@ -420,9 +423,9 @@ Public Class clsTCPIP
             '送信
             ns.Write(sendBytes, 0, sendBytes.Length)
             tcpResult = "○ - " & "ファイル送信に成功" & " [" & My.Computer.Name & "] → [" & ip & ":" & port & "]"
-            tcpFlag = True
 
             client.Close()
+            tcpFlag = True
 
             client = Nothing
 
@@ -449,8 +452,8 @@ Public Class clsTCPIP
             Dim str As String = Encoding.ASCII.GetString(bytes, 0, len)
             tcpResult = "○ - " & "受信を完了しました" & " [" & str & "]"
             tcpcmd = str
-            tcpFlag = True
             client.Close()
+            tcpFlag = True
 
         Catch ex As Exception
             tcpResult = "× - " & ex.Message
@@ -481,9 +484,9 @@ Public Class clsTCPIP
             tcpResult = If(triggerFlag, _
                          "○ - " & "トリガ送信に成功" & " [" & My.Computer.Name & "] → [" & ip & ":" & port & "]", _
                          "○ - " & "コマンド送信に成功" & " """ & sendString & """ → [" & ip & ":" & port & "]")
-            tcpFlag = True
 
             client.Close()
+            tcpFlag = True
 
             client = Nothing
 
@@ -511,8 +514,8 @@ Public Class clsTCPIP
             Dim str As String = Encoding.ASCII.GetString(bytes, 0, len)
             tcpResult = "○ - " & "コマンド受信に成功" & " """ & str & """ ← [" & ip & ":" & port & "]"
             tcpcmd = str
-            tcpFlag = True
             client.Close()
+            tcpFlag = True
 
             client = Nothing
 

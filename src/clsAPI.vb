@@ -1,6 +1,6 @@
 ''' <summary>
 ''' Mouse and keyboard commands: moves the pointer, clicks and drags through user32's mouse_event,
-''' and sends keys in SendKeys notation. A point is "x y" or "x,y".
+''' and sends keys in SendKeys notation through user32's keybd_event. A point is "x y" or "x,y".
 ''' </summary>
 Public Class clsAPI
     Implements IDisposable
@@ -10,6 +10,17 @@ Public Class clsAPI
     Private Const MOUSEEVENTF_LEFTUP As Integer = &H4
     Private Const MOUSEEVENTF_RIGHTDOWN As Integer = &H8
     Private Const MOUSEEVENTF_RIGHTUP As Integer = &H10
+    Private Declare Sub keybd_event Lib "user32" (ByVal bVk As Byte, ByVal bScan As Byte, ByVal dwFlags As Integer, ByVal dwExtraInfo As IntPtr)
+    Private Declare Unicode Function VkKeyScan Lib "user32" Alias "VkKeyScanW" (ByVal ch As Char) As Short
+    Private Const KEYEVENTF_KEYUP As Integer = &H2
+
+    ''' <summary>
+    ''' The SendKeys names that are not the name of a Keys value.
+    ''' </summary>
+    Private Shared ReadOnly keyNames As New Dictionary(Of String, Keys)(StringComparer.OrdinalIgnoreCase) From {
+        {"BACKSPACE", Keys.Back}, {"BS", Keys.Back}, {"BKSP", Keys.Back}, {"BREAK", Keys.Cancel}, {"DEL", Keys.Delete},
+        {"ESC", Keys.Escape}, {"INS", Keys.Insert}, {"PGDN", Keys.PageDown}, {"PGUP", Keys.PageUp},
+        {"PRTSC", Keys.PrintScreen}, {"SCROLLLOCK", Keys.Scroll}}
 
     Private clsParent As clsTBasic
     ''' <summary>
@@ -58,8 +69,51 @@ Public Class clsAPI
             ' The click reaches the window through the window system; let it take the focus first.
             Threading.Thread.Sleep(100)
             Application.DoEvents()
-            SendKeys.SendWait(keys)
+            sendKeys(keys)
         End If
+    End Sub
+
+    ''' <summary>
+    ''' Sends keys in SendKeys notation: characters, ~ for ENTER, {NAME} keys, a character in
+    ''' braces such as {+} as itself, and + ^ % holding SHIFT, CTRL and ALT for the next key.
+    ''' An unknown name throws.
+    ''' </summary>
+    Private Sub sendKeys(ByVal keys As String)
+        Dim held As New List(Of Byte)
+        Dim i As Integer = 0
+        While i < keys.Length
+            Dim vk As Integer
+            Dim modifier As Integer = "+^%".IndexOf(keys(i))
+            If modifier >= 0 Then
+                held.Add(CByte({Windows.Forms.Keys.ShiftKey, Windows.Forms.Keys.ControlKey, Windows.Forms.Keys.Menu}(modifier)))
+                keybd_event(held.Last(), 0, 0, IntPtr.Zero)
+                i += 1
+                Continue While
+            ElseIf keys(i) = "{"c Then
+                ' The name ends at the first "}" after its first character, so "{}}" is "}".
+                Dim name As String = keys.Substring(i + 1, keys.IndexOf("}"c, i + 2) - i - 1)
+                i += name.Length + 2
+                If name.Length = 1 Then
+                    vk = VkKeyScan(name(0))
+                ElseIf keyNames.ContainsKey(name) Then
+                    vk = keyNames(name)
+                Else
+                    vk = [Enum].Parse(GetType(Windows.Forms.Keys), name, True)
+                End If
+            Else
+                vk = If(keys(i) = "~"c, Windows.Forms.Keys.Enter, VkKeyScan(keys(i)))
+                i += 1
+            End If
+            ' VkKeyScan gives the key in the low byte and the shift it needs in bit 8.
+            If (vk And &H100) <> 0 Then keybd_event(Windows.Forms.Keys.ShiftKey, 0, 0, IntPtr.Zero)
+            keybd_event(CByte(vk And &HFF), 0, 0, IntPtr.Zero)
+            keybd_event(CByte(vk And &HFF), 0, KEYEVENTF_KEYUP, IntPtr.Zero)
+            If (vk And &H100) <> 0 Then keybd_event(Windows.Forms.Keys.ShiftKey, 0, KEYEVENTF_KEYUP, IntPtr.Zero)
+            For Each key As Byte In held
+                keybd_event(key, 0, KEYEVENTF_KEYUP, IntPtr.Zero)
+            Next
+            held.Clear()
+        End While
     End Sub
 
     ''' <summary>

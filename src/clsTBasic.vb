@@ -434,8 +434,8 @@ Public Class clsTBasic
                                 psi.RedirectStandardOutput = True
                                 psi.FileName = strHairetu(1)
                                 Using prev_process = Process.Start(psi)
-                                    prev_process.WaitForExit()
                                     strResult = prev_process.StandardOutput.ReadToEnd()
+                                    prev_process.WaitForExit()
                                 End Using
 
                             Catch exp As Exception
@@ -453,8 +453,8 @@ Public Class clsTBasic
                                 psi.FileName = strHairetu(1)
                                 psi.Arguments = Trim(strOptions)
                                 Using prev_process = Process.Start(psi)
-                                    prev_process.WaitForExit()
                                     strResult = prev_process.StandardOutput.ReadToEnd()
+                                    prev_process.WaitForExit()
                                 End Using
 
                             Catch exp As Exception
@@ -476,8 +476,8 @@ Public Class clsTBasic
                                 psi.CreateNoWindow = True
                                 psi.UseShellExecute = False
                                 Using prev_process = Process.Start(psi)
-                                    prev_process.WaitForExit()
                                     retStr = prev_process.StandardOutput.ReadToEnd()
+                                    prev_process.WaitForExit()
                                 End Using
                                 setValue(strHairetu(1).Replace("(", "").Replace(")", ""), retStr)
                                 strResult = "○ - 成功 " & strHairetu(0) & " " & strHairetu(1)
@@ -500,8 +500,8 @@ Public Class clsTBasic
                                 psi.CreateNoWindow = True
                                 psi.UseShellExecute = False
                                 Using prev_process = Process.Start(psi)
-                                    prev_process.WaitForExit()
                                     retStr = prev_process.StandardOutput.ReadToEnd()
+                                    prev_process.WaitForExit()
                                 End Using
                                 setValue(strHairetu(1).Replace("(", "").Replace(")", ""), retStr)
                                 strResult = "○ - 成功 " & strHairetu(0) & " " & strOptions

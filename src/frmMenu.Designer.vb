@@ -262,7 +262,7 @@ Partial Class frmMenu
         Me.grdMaster.Name = "grdMaster"
         Me.grdMaster.ReadOnly = True
         Me.grdMaster.RowHeadersVisible = False
-        Me.grdMaster.RowTemplate.Height = 21
+        Me.grdMaster.RowTemplate.Height = 34
         Me.grdMaster.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
         Me.grdMaster.Size = New System.Drawing.Size(317, 431)
         Me.grdMaster.TabIndex = 1

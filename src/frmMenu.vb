@@ -534,7 +534,7 @@ Public Class frmMenu
     End Sub
 
     Private Sub menuitem5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles menuitem5.Click
-        System.Diagnostics.Process.Start(frmParent.compassDir)
+        openDocument(frmParent.compassDir)
     End Sub
 
     Private Sub menuitem6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles menuitem6.Click
@@ -594,10 +594,10 @@ Public Class frmMenu
             Case "menu"
                 Dim st As String
                 st = Path.Combine(frmParent.compassDir, Path.Combine(txtDetail.Text(), "compass.txt"))
-                System.Diagnostics.Process.Start(st)
+                openDocument(st)
             Case "TBasic"
                 'TBasicのソースファイルを開いて編集する
-                System.Diagnostics.Process.Start(frmParent.compassPath)
+                openDocument(frmParent.compassPath)
         End Select
     End Sub
 

@@ -312,4 +312,16 @@ Module modPublic
         Return Mid(ret, 1, 8)
     End Function
 
+    ''' <summary>
+    ''' Opens a file or folder with the desktop's handler: xdg-open on Unix, where Mono's shell
+    ''' execute opens no documents, else Process.Start.
+    ''' </summary>
+    Public Sub openDocument(ByVal target As String)
+        If Environment.OSVersion.Platform = PlatformID.Unix Then
+            Process.Start(New ProcessStartInfo("xdg-open", """" & target & """") With {.UseShellExecute = False})
+        Else
+            Process.Start(target)
+        End If
+    End Sub
+
 End Module

@@ -2,16 +2,19 @@
  * Stand-in for the Windows DLLs that the program declares (winmm.dll, kernel32, user32), built by
  * the build into libcompassnative.so and mapped to those names by <dllmap> in ActiveCompass.exe.config.
  * winmm: the millisecond clock. kernel32: Sleep and the serial-port calls of clsRS232C, over POSIX
- * termios (the port name is a device path). user32: mouse button events, sent to the X server by XTest.
+ * termios (the port name is a device path). user32: mouse button and key events, sent to the X server
+ * by XTest, and VkKeyScanW for a US keyboard layout.
  */
 #define _GNU_SOURCE
 #include <errno.h>
 #include <fcntl.h>
 #include <stdint.h>
+#include <string.h>
 #include <termios.h>
 #include <time.h>
 #include <unistd.h>
 #include <X11/Xlib.h>
+#include <X11/keysym.h>
 #include <X11/extensions/XTest.h>
 
 /* ---- winmm ---- */
@@ -129,16 +132,67 @@ int CloseHandle(intptr_t h)
 #define MOUSEEVENTF_MIDDLEDOWN 0x20
 #define MOUSEEVENTF_MIDDLEUP 0x40
 
+static Display *dpy;
+static int display(void) { return dpy || (dpy = XOpenDisplay(NULL)); }
+
 void mouse_event(int flags, int dx, int dy, int data, intptr_t extra)
 {
-    static Display *dpy;
     (void)dx; (void)dy; (void)data; (void)extra;
-    if (!dpy && !(dpy = XOpenDisplay(NULL))) return;
+    if (!display()) return;
     if (flags & MOUSEEVENTF_LEFTDOWN) XTestFakeButtonEvent(dpy, 1, True, CurrentTime);
     if (flags & MOUSEEVENTF_LEFTUP) XTestFakeButtonEvent(dpy, 1, False, CurrentTime);
     if (flags & MOUSEEVENTF_RIGHTDOWN) XTestFakeButtonEvent(dpy, 3, True, CurrentTime);
     if (flags & MOUSEEVENTF_RIGHTUP) XTestFakeButtonEvent(dpy, 3, False, CurrentTime);
     if (flags & MOUSEEVENTF_MIDDLEDOWN) XTestFakeButtonEvent(dpy, 2, True, CurrentTime);
     if (flags & MOUSEEVENTF_MIDDLEUP) XTestFakeButtonEvent(dpy, 2, False, CurrentTime);
+    XSync(dpy, False);
+}
+
+/* The punctuation keys of a US keyboard: their virtual-key codes, and the character each gives
+ * without and with SHIFT. A printable ASCII character is its own keysym. */
+static const int oem_vk[] = {0xC0, 0xBD, 0xBB, 0xDB, 0xDD, 0xDC, 0xBA, 0xDE, 0xBC, 0xBE, 0xBF};
+static const char oem_plain[] = "`-=[]\\;',./", oem_shifted[] = "~_+{}|:\"<>?", digit_shifted[] = ")!@#$%^&*(";
+
+/* The key and, in bit 8, the SHIFT that type ch; -1 when no key types it. */
+short VkKeyScanW(uint16_t ch)
+{
+    const char *p;
+    if (ch >= 'a' && ch <= 'z') return (short)(ch - 'a' + 'A');
+    if ((ch >= 'A' && ch <= 'Z') || ch == ' ') return (short)(ch == ' ' ? ch : ch | 0x100);
+    if (ch >= '0' && ch <= '9') return (short)ch;
+    if (ch == 0 || ch > 127) return -1;
+    if ((p = strchr(digit_shifted, ch))) return (short)(('0' + (p - digit_shifted)) | 0x100);
+    if ((p = strchr(oem_plain, ch))) return (short)oem_vk[p - oem_plain];
+    if ((p = strchr(oem_shifted, ch))) return (short)(oem_vk[p - oem_shifted] | 0x100);
+    return -1;
+}
+
+static KeySym keysym_of(int vk)
+{
+    static const struct { int vk; KeySym sym; } named[] = {
+        {0x03, XK_Break}, {0x08, XK_BackSpace}, {0x09, XK_Tab}, {0x0D, XK_Return}, {0x10, XK_Shift_L},
+        {0x11, XK_Control_L}, {0x12, XK_Alt_L}, {0x13, XK_Pause}, {0x14, XK_Caps_Lock}, {0x1B, XK_Escape},
+        {0x20, XK_space}, {0x21, XK_Prior}, {0x22, XK_Next}, {0x23, XK_End}, {0x24, XK_Home}, {0x25, XK_Left},
+        {0x26, XK_Up}, {0x27, XK_Right}, {0x28, XK_Down}, {0x2C, XK_Print}, {0x2D, XK_Insert},
+        {0x2E, XK_Delete}, {0x2F, XK_Help}, {0x6A, XK_KP_Multiply}, {0x6B, XK_KP_Add},
+        {0x6D, XK_KP_Subtract}, {0x6F, XK_KP_Divide}, {0x90, XK_Num_Lock}, {0x91, XK_Scroll_Lock}};
+    if (vk >= '0' && vk <= '9') return XK_0 + (vk - '0');
+    if (vk >= 'A' && vk <= 'Z') return XK_a + (vk - 'A');
+    if (vk >= 0x70 && vk <= 0x7F) return XK_F1 + (vk - 0x70);
+    for (unsigned i = 0; i < sizeof oem_vk / sizeof oem_vk[0]; i++)
+        if (vk == oem_vk[i]) return (KeySym)(unsigned char)oem_plain[i];
+    for (unsigned i = 0; i < sizeof named / sizeof named[0]; i++)
+        if (vk == named[i].vk) return named[i].sym;
+    return NoSymbol;
+}
+
+#define KEYEVENTF_KEYUP 0x02
+
+void keybd_event(unsigned char vk, unsigned char scan, int flags, intptr_t extra)
+{
+    KeyCode code;
+    (void)scan; (void)extra;
+    if (!display() || !(code = XKeysymToKeycode(dpy, keysym_of(vk)))) return;
+    XTestFakeKeyEvent(dpy, code, !(flags & KEYEVENTF_KEYUP), CurrentTime);
     XSync(dpy, False);
 }

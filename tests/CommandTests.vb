@@ -20,6 +20,16 @@ Public Class CommandTests
     End Sub
 
     <Fact>
+    Public Sub WaitingForAProgramWithMoreOutputThanAPipeHoldsEnds()
+        Using h As New Harness(Harness.Program("[t]", "実行待機して結果を取得 ($big) /usr/bin/seq 30000"))
+            h.Start(Sub()
+                        h.RunTitle("t")
+                        Assert.EndsWith(vbLf & "30000" & vbLf, h.Value("$big"))
+                    End Sub)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub StopEndsTheTitleAndCloseClosesTheMenu()
         Using h As New Harness(Harness.Program("[t]", "計算 ($a) 1", "停止", "計算 ($a) 2", "[c]", "閉じる"))
             h.Start(Sub()

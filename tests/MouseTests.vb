@@ -65,22 +65,18 @@ Public Class MouseTests
     End Sub
 
     <Fact>
-    Public Sub SendkeysAfterClickTypesIntoTheTextBoxItClicked()
-        Using h As New Harness(Harness.Program("[t]", "sendkeys_after_click $p abc"))
-            h.Start(Sub()
-                        Using f As New Form With {.StartPosition = FormStartPosition.Manual, .Location = New Point(600, 600)}
-                            Dim box As New TextBox With {.Top = 40}
-                            f.Controls.Add(New TextBox())
-                            f.Controls.Add(box)
-                            f.Show()
-                            f.Activate()
-                            Harness.Pump(200)
-                            h.menu.clsTB.setValue("$p", At(box).Replace(" ", ","))
-                            h.menu.clsTB.run("t")
-                            Harness.Pump(300)
-                            Assert.Equal("abc", box.Text)
-                        End Using
-                    End Sub)
+    Public Sub SendkeysAfterClickTypesIntoAnotherProgramsWindow()
+        Using h As New Harness(Harness.Program("[t]", "sendkeys_after_click 1050,130 ab+c{ENTER}"))
+            Dim typed = Path.Combine(h.dir, "typed")
+            Using xterm = Process.Start("xterm", "-geometry 30x4+1000+100 -e sh -c 'cat > " & typed & "'")
+                h.Start(Sub()
+                            Harness.Pump(1500)
+                            h.RunTitle("t")
+                            Harness.Pump(500)
+                            Assert.Equal("abC" & vbLf, File.ReadAllText(typed))
+                        End Sub)
+                xterm.Kill()
+            End Using
         End Using
     End Sub
 

@@ -16,6 +16,24 @@ Public Class StartTests
     End Sub
 
     <Fact>
+    Public Sub EveryTitleRowIsTallEnoughForTheListToDrawItsTitle()
+        Using h As New Harness(Harness.Program("[初期設定]", "[abc]", "[足し算]"))
+            h.Start(Sub()
+                        Dim grid = h.menu.grdMaster
+                        Using shot As New Drawing.Bitmap(grid.Width, grid.Height)
+                            grid.DrawToBitmap(shot, New Drawing.Rectangle(Drawing.Point.Empty, grid.Size))
+                            For Each r As DataGridViewRow In grid.Rows
+                                ' The title is drawn when some pixels at the row's start differ from its background.
+                                Dim area = grid.GetRowDisplayRectangle(r.Index, False)
+                                Dim back = shot.GetPixel(area.Right - 5, area.Top + area.Height \ 2)
+                                Assert.Contains(Enumerable.Range(area.Left + 2, 100), Function(x) Enumerable.Range(area.Top + 2, area.Height - 4).Any(Function(y) shot.GetPixel(x, y) <> back))
+                            Next
+                        End Using
+                    End Sub)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub MenuModeListsEntriesAndOpensTheEntrysCompass()
         Using h As New Harness("モード 目次" & vbCrLf & "[First entry] one" & vbCrLf & "[Second entry] two" & vbCrLf)
             Directory.CreateDirectory(Path.Combine(h.dir, "two"))
@@ -54,6 +72,29 @@ Public Class StartTests
                     End Sub)
             Dim area = Screen.PrimaryScreen.Bounds
             Assert.Equal(String.Join(",", 2, area.X, area.Y, 400, 300, True, True), seen)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub EditAndOpenFolderHandTheFileAndItsFolderToTheDesktopsOpener()
+        Using h As New Harness(Harness.Program("[t]"))
+            Dim opener = Path.Combine(h.dir, "bin", "xdg-open"), opened = Path.Combine(h.dir, "opened")
+            Directory.CreateDirectory(Path.GetDirectoryName(opener))
+            File.WriteAllText(opener, "#!/bin/sh" & vbLf & "echo ""$1"" >> " & opened & vbLf)
+            Process.Start("chmod", "+x " & opener).WaitForExit()
+            Dim searchPath = Environment.GetEnvironmentVariable("PATH")
+            Environment.SetEnvironmentVariable("PATH", Directory.GetParent(opener).FullName & ":" & searchPath)
+            Try
+                h.Start(Sub()
+                            h.menu.btnEdit.PerformClick()
+                            h.menu.menuitem5.PerformClick()
+                            Harness.Pump(500)
+                            Assert.Equal({h.dir, Path.Combine(h.dir, "compass.txt")}, File.ReadAllLines(opened).OrderBy(Function(line) line.Length))
+                            Assert.True(h.menu.Visible)
+                        End Sub)
+            Finally
+                Environment.SetEnvironmentVariable("PATH", searchPath)
+            End Try
         End Using
     End Sub
 

@@ -91,4 +91,30 @@ Public Class TcpTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub AFailedReceiveStoresNothingStale()
+        Dim p = FreePorts(2)
+        Using h As New Harness(Harness.Program("[t]", "read_command ($r) 127.0.0.1 " & p(0), "[u]", "コマンド受信 ($r) 127.0.0.1 " & p(1)))
+            h.Start(Sub()
+                        Dim peer = Send(p(0), "pong-1", True)
+                        h.RunTitle("t")
+                        Assert.Equal("pong-1", h.Value("$r"))
+                        h.RunTitle("u")
+                        Assert.Equal("", h.Value("$r"))
+                    End Sub)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub EverySendEndsItsConnection()
+        Dim p = FreePorts(20)
+        Using h As New Harness(Harness.Program({"[t]"}.Concat(p.Select(Function(port) "send_command 127.0.0.1 " & port & " x")).ToArray()))
+            h.Start(Sub()
+                        Dim peers = p.Select(Function(port) Receive(port)).ToArray()
+                        h.RunTitle("t")
+                        Assert.True(Task.WaitAll(peers, 5000))
+                    End Sub)
+        End Using
+    End Sub
+
 End Class
