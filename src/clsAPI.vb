@@ -105,10 +105,12 @@ Public Class clsAPI
                 i += 1
             End If
             ' VkKeyScan gives the key in the low byte and the shift it needs in bit 8.
-            If (vk And &H100) <> 0 Then keybd_event(Windows.Forms.Keys.ShiftKey, 0, 0, IntPtr.Zero)
+            If (vk And &H100) <> 0 Then
+                held.Add(Windows.Forms.Keys.ShiftKey)
+                keybd_event(held.Last(), 0, 0, IntPtr.Zero)
+            End If
             keybd_event(CByte(vk And &HFF), 0, 0, IntPtr.Zero)
             keybd_event(CByte(vk And &HFF), 0, KEYEVENTF_KEYUP, IntPtr.Zero)
-            If (vk And &H100) <> 0 Then keybd_event(Windows.Forms.Keys.ShiftKey, 0, KEYEVENTF_KEYUP, IntPtr.Zero)
             For Each key As Byte In held
                 keybd_event(key, 0, KEYEVENTF_KEYUP, IntPtr.Zero)
             Next

@@ -158,8 +158,8 @@ short VkKeyScanW(uint16_t ch)
 {
     const char *p;
     if (ch >= 'a' && ch <= 'z') return (short)(ch - 'a' + 'A');
-    if ((ch >= 'A' && ch <= 'Z') || ch == ' ') return (short)(ch == ' ' ? ch : ch | 0x100);
-    if (ch >= '0' && ch <= '9') return (short)ch;
+    if (ch >= 'A' && ch <= 'Z') return (short)(ch | 0x100);
+    if ((ch >= '0' && ch <= '9') || ch == ' ') return (short)ch;
     if (ch == 0 || ch > 127) return -1;
     if ((p = strchr(digit_shifted, ch))) return (short)(('0' + (p - digit_shifted)) | 0x100);
     if ((p = strchr(oem_plain, ch))) return (short)oem_vk[p - oem_plain];
