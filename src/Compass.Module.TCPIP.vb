@@ -240,6 +240,7 @@ Public Class clsTCPIP
                 Case "ファイル受信待機", "wait_read_file"
                     Dim str = cmds(1)
                     tcpFlag = False
+                    tcpcmd = Nothing
                     If (tcp_localTCP_Flag) Then
                         server = New TcpListener(IPAddress.Loopback, str)
                     Else
@@ -255,16 +256,16 @@ Public Class clsTCPIP
                     server.Stop()
 
                     server = Nothing
-                    If Not clsParent.stopFlag Then
+                    If Not clsParent.stopFlag And tcpcmd IsNot Nothing Then
 
-                        ' The file is written only when the step was not stopped; malformed Base64
-                        ' throws FormatException, which goes to the caller.
+                        ' The file is written only when the step was not stopped and the worker
+                        ' received it; malformed Base64 throws FormatException, which goes to the caller.
                         Dim data As Byte() = Convert.FromBase64String(tcpcmd)
 
                         Dim filename = cmds(2)
-                        Dim fs As New System.IO.FileStream(filename, System.IO.FileMode.Create, System.IO.FileAccess.Write)
-                        fs.Write(data, 0, data.Length)
-                        fs.Close()
+                        Using fs As New System.IO.FileStream(filename, System.IO.FileMode.Create, System.IO.FileAccess.Write)
+                            fs.Write(data, 0, data.Length)
+                        End Using
                     End If
 
                     If tcpFlag Then rtn = tcpResult
@@ -436,10 +437,10 @@ Public Class clsTCPIP
     End Sub
 
     Public Sub tcpListen()
+        Dim client As TcpClient = Nothing
         Try
 
             Dim stream As NetworkStream
-            Dim client As TcpClient
             client = server.AcceptTcpClient()
 
             stream = client.GetStream()
@@ -456,14 +457,15 @@ Public Class clsTCPIP
             tcpFlag = True
 
         Catch ex As Exception
+            If client IsNot Nothing Then client.Close()
             tcpResult = "× - " & ex.Message
             tcpFlag = True
         End Try
     End Sub
 
     Public Sub tcpSend()
+        Dim client As New TcpClient()
         Try
-            Dim client As New TcpClient()
             client.Connect(ip, port)
 
             'バイト型配列(データ格納)
@@ -491,6 +493,7 @@ Public Class clsTCPIP
             client = Nothing
 
         Catch ex As Exception
+            client.Close()
             tcpResult = "× - " & ex.Message
             tcpFlag = True
         End Try
@@ -540,11 +543,19 @@ Public Class clsTCPIP
 
             Dim bytes() As Byte = New [Byte](3000) {}
             Dim len As Integer = stream.Read(bytes, 0, bytes.Length)
+            ' Read gives 0 once the peer has closed; the connection is closed too, so the next
+            ' read_data connects again.
+            If len = 0 Then
+                client_datarecieve.Close()
+                datarecieve_open_flag = False
+            End If
             Dim str As String = Encoding.ASCII.GetString(bytes, 0, len)
             tcpResult = "○ - " & "データ受信に成功" & " """ & str & """ ← [" & ip & ":" & port & "]"
             tcpcmd = str
             tcpFlag = True
         Catch ex As Exception
+            client_datarecieve.Close()
+            datarecieve_open_flag = False
             tcpResult = "× - " & ex.Message
             tcpFlag = True
         End Try
@@ -558,18 +569,19 @@ Public Class clsTCPIP
         ' Only the first call does any work; later calls find disposedValue already set.
         If Not Me.disposedValue Then
             If disposing Then
+                client_datarecieve.Close()
                 If (server IsNot Nothing) Then
                     Try
                         server.Stop()
-                        threadDataRecieve.Abort()
+                        threadDataRecieve?.Abort()
                         threadDataRecieve = Nothing
-                        threadListen.Abort()
+                        threadListen?.Abort()
                         threadListen = Nothing
-                        threadRecieve.Abort()
+                        threadRecieve?.Abort()
                         threadRecieve = Nothing
-                        threadSend.Abort()
+                        threadSend?.Abort()
                         threadSend = Nothing
-                        threadSerialListen.Abort()
+                        threadSerialListen?.Abort()
                         threadSerialListen = Nothing
 
                     Catch ex As Exception

@@ -100,7 +100,7 @@ Public Class clsFILEandIO
                         If readLineText = fromText Then
                             isStart = True
                             'fromTextは、取得しない
-                            readLineText = sr.ReadLine()
+                            Continue While
                         ElseIf isStart And readLineText = toText Then
                             'toTextは、取得しない
                             isStart = False

@@ -31,12 +31,13 @@ Public Class clsImage
                     myFileName = "pic" & Format(Now, "yyyyMMdd_HHmmss") + "." + cmds(3)
                 Case "連番", "increment"
                     myFileName = System.IO.Path.Combine(myFolder, "pic" & 1 & "." & cmds(3))
-                    ' The loop runs downward and every hit overwrites the name, so the name kept
-                    ' is one past the lowest existing number. With pic1 and pic3 present, pic2 is
+                    ' The loop runs downward and stops at the first hit, so the name kept is one
+                    ' past the highest existing number. With pic1 and pic3 present, pic4 is
                     ' chosen; with none present, pic1. Numbers above 10000 are never checked.
                     For i As Integer = 10000 To 1 Step -1
                         If (System.IO.File.Exists(System.IO.Path.Combine(myFolder, "pic" & i & "." & cmds(3)))) Then
                             myFileName = System.IO.Path.Combine(myFolder, "pic" & (i + 1) & "." & cmds(3))
+                            Exit For
                         End If
                     Next
                 Case "連番１桁", "連番２桁", "連番３桁", "連番４桁"
@@ -46,11 +47,12 @@ Public Class clsImage
                     ' kept are the width minus the digit count, so width 3 with 7 gives "007".
                     myFileName = System.IO.Path.Combine(myFolder, "pic" & Mid(digitStr, 1, digitStr.Length - Trim(Str(1)).Length) & 1 & "." & cmds(3))
                     ' Width 3 gives 1000, so the scan covers 999 down to 1 and keeps the same
-                    ' lowest-hit rule as above.
+                    ' highest-hit rule as above.
                     Dim imax As Integer = Math.Pow(10, digitStr.Length)
                     For i As Integer = imax - 1 To 1 Step -1
                         If (System.IO.File.Exists(System.IO.Path.Combine(myFolder, "pic" & Mid(digitStr, 1, digitStr.Length - Trim(Str(i)).Length) & i & "." & cmds(3)))) Then
                             myFileName = System.IO.Path.Combine(myFolder, "pic" & Mid(digitStr, 1, digitStr.Length - Trim(Str(i + 1)).Length) & (i + 1) & "." & cmds(3))
+                            Exit For
                         End If
                     Next
                 Case Else
@@ -84,6 +86,7 @@ Public Class clsImage
                     If ido.GetDataPresent(DataFormats.Bitmap) Then
                         Dim img As System.Drawing.Image = ido.GetData(DataFormats.Bitmap)
                         img.Save(System.IO.Path.Combine(myFolder, myFileName), myFormat)
+                        img.Dispose()
                     End If
                 Case Else
 

@@ -13,10 +13,10 @@ Public Class clsMouseEvent
 
 #Region "参照 API"
     'メディアタイマー基準時刻取得
-    Private Declare Function timeGetTime Lib "winmm.dll" () As Long
+    Private Declare Function timeGetTime Lib "winmm.dll" () As UInteger
 
     'スリープ（指定された時間の間、実行を停止する）
-    Private Declare Sub Sleep Lib "kernel32" (ByVal dwMilliseconds As Long)
+    Private Declare Sub Sleep Lib "kernel32" (ByVal dwMilliseconds As Integer)
     '引数
     'Millseconds As Long　：　中断する時間（ミリ秒）
 #End Region

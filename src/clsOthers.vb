@@ -18,7 +18,7 @@ Public Class clsOthers
     Private frmBrowser As frmDialogWebBrowser
 #Region "参照 API"
     'メディアタイマー基準時刻取得
-    Private Declare Function timeGetTime Lib "winmm.dll" () As Long
+    Private Declare Function timeGetTime Lib "winmm.dll" () As UInteger
 #End Region
     Public Sub New(clsParent As clsTBasic)
         Me.clsParent = clsParent
@@ -138,6 +138,7 @@ Public Class clsOthers
 
 
                 Case "open_browser", "ブラウザを開く"
+                    If frmBrowser IsNot Nothing Then frmBrowser.Dispose()
                     frmBrowser = New frmDialogWebBrowser
                     frmBrowser.Show()
                     ret = "○ - 成功 " & cmds(0)

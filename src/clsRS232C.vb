@@ -22,8 +22,7 @@ Public Class clsRS232C
                 Case "RS232C.開始", "RS232C.open"
                     ' The argument count picks the settings. 0 means COM1 at 9600 8N1, 1 means a
                     ' named port, and 5 means port, baud, data bits, parity and stop bits. Any
-                    ' other count leaves myResult True, so the command reports success with no
-                    ' port opened.
+                    ' other count opens no port and reports failure.
                     Select Case cmds.Length - 1
                         Case 0
                             myResult = Connect("COM1", 9600, 8, NOPARITY, ONESTOPBIT)
@@ -31,6 +30,8 @@ Public Class clsRS232C
                             myResult = Connect(cmds(1), 9600, 8, NOPARITY, ONESTOPBIT)
                         Case 5
                             myResult = Connect(cmds(1), CInt(cmds(2)), CByte(cmds(3)), CInt(cmds(4)), CInt(cmds(5)))
+                        Case Else
+                            myResult = False
                     End Select
                 Case "RS232C.終了", "RS232C.close"
                     myResult = Close()
@@ -64,8 +65,8 @@ Public Class clsRS232C
                         ret = "× - 失敗 (" & cmdText & ")"
                     Else
                         Dim flag As Integer
-                        ' A reply made only of NUL characters counts as no response. Read decodes
-                        ' its whole buffer, so unfilled bytes show up here as NULs.
+                        ' A reply that is empty or made only of NUL characters counts as no
+                        ' response.
                         For i As Integer = 0 To ret.Length - 1
                             If ret(i) <> ChrW(0) Then
                                 flag = 1
@@ -204,8 +205,10 @@ Public Class clsRS232C
         ByVal Parity As Integer,
         ByVal StopBit As Integer) As Boolean
 
-        ' Share mode 0 opens the port exclusively, so this fails while another handle holds it.
-        ' Port names from COM10 upward need the \\.\ prefix.
+        ' Share mode 0 opens the port exclusively, so this fails while another handle holds it;
+        ' a port this object still holds is closed first. Port names from COM10 upward need the
+        ' \\.\ prefix.
+        If hSerialPort <> IntPtr.Zero Then Close()
         hSerialPort = CreateFile(PortNum, GENERIC_READ Or GENERIC_WRITE, 0, IntPtr.Zero, OPEN_EXISTING, FILE_ATTRIBUTE_NORMAL, IntPtr.Zero)
         ' CreateFile signals failure with -1 (INVALID_HANDLE_VALUE), not zero.
         If hSerialPort.ToInt32 = (-1) Then
@@ -213,8 +216,10 @@ Public Class clsRS232C
         End If
 
         ' The current state is read first, so every field not set below keeps the driver's value.
+        ' Where a setting fails, the port is closed again.
         Dim deviceSetting As DCB
         If GetCommState(hSerialPort, deviceSetting) = False Then
+            Close()
             Return False
         End If
 
@@ -224,12 +229,14 @@ Public Class clsRS232C
         deviceSetting.StopBits = StopBit
 
         If SetCommState(hSerialPort, deviceSetting) = False Then
+            Close()
             Return False
         End If
 
         Dim timeoutSetting As COMMTIMEOUTS
 
         If GetCommTimeouts(hSerialPort, timeoutSetting) = False Then
+            Close()
             Return False
         End If
         ' An interval of MAXDWORD with zero totals makes ReadFile return at once with whatever is
@@ -241,6 +248,7 @@ Public Class clsRS232C
         timeoutSetting.WriteTotalTimeoutMultiplier = 0&
 
         If SetCommTimeouts(hSerialPort, timeoutSetting) = False Then
+            Close()
             Return False
         End If
         Return True
@@ -265,7 +273,7 @@ Public Class clsRS232C
     End Function
 
     ''' <summary>
-    ''' Returns True whether or not ReadFile succeeds. A failed read leaves an empty string.
+    ''' Returns False when ReadFile fails, with an empty string.
     ''' </summary>
     Public Function Read(ByRef str As String) As Boolean
         Dim flag As Boolean
@@ -273,22 +281,23 @@ Public Class clsRS232C
 
         Dim cReadSize As Integer = 1024
         Dim readSize As Integer
-        ' The buffer is 1025 bytes but only 1024 are requested, and all of it is decoded rather
-        ' than just readSize. Trailing NULs therefore remain in the string.
+        ' The buffer is 1025 bytes but only 1024 are requested, and only the readSize bytes read
+        ' are decoded.
         Dim readBuffer() As Byte = New Byte(0 To cReadSize) {}
         ' flag is False here, so this branch runs when ReadFile succeeds.
         If flag = (Not ReadFile(hSerialPort, readBuffer, cReadSize, readSize, IntPtr.Zero)) Then
-            str = oEnc.GetString(readBuffer)
+            str = oEnc.GetString(readBuffer, 0, readSize)
         Else
             str = ""
+            Return False
         End If
         flag = True
         Return flag
     End Function
 
     ''' <summary>
-    ''' Also always returns True. On success all bytecount bytes are converted with Hex, regardless
-    ''' of readSize.
+    ''' Also returns False when ReadFile fails. On success the readSize bytes read are converted to
+    ''' two hex digits each.
     ''' </summary>
     Public Function ReadHex(ByRef str As String, bytecount As Integer) As Boolean
         Dim flag As Boolean
@@ -299,12 +308,13 @@ Public Class clsRS232C
         Dim readBuffer() As Byte = New Byte(0 To bytecount) {}
         If flag = (Not ReadFile(hSerialPort, readBuffer, cReadSize, readSize, IntPtr.Zero)) Then
             str = ""
-            For i As Integer = 0 To bytecount - 1
-                str &= Format(Hex(readBuffer(i)), "00")
+            For i As Integer = 0 To readSize - 1
+                str &= Right("0" & Hex(readBuffer(i)), 2)
             Next
 
         Else
             str = ""
+            Return False
         End If
         flag = True
         Return flag
@@ -313,7 +323,8 @@ Public Class clsRS232C
     '受信ポートをクローズする
     <MethodImpl(MethodImplOptions.Synchronized)>
     Public Function Close() As Boolean
-        Return CloseHandle(hSerialPort)
+        Close = CloseHandle(hSerialPort)
+        hSerialPort = IntPtr.Zero
     End Function
 
 #End Region

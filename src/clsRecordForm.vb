@@ -11,8 +11,7 @@ Public Class clsRecordForm
 
     Public Function run(ByVal cmds() As String, ByVal cmdText As String) As String
         Dim strOutMsg As String = ""
-        ' Any exception, such as a missing argument, is swallowed, and "" is returned because the
-        ' success message is set only after a branch finishes.
+        ' Any exception, such as a missing argument, ends the command with a × line.
         Try
             Dim strCmd As String = cmds(0)
             Select Case strCmd
@@ -120,6 +119,7 @@ Public Class clsRecordForm
 
             End Select
         Catch ex As Exception
+            strOutMsg = "× - 失敗 " & ex.Message
         End Try
 
         Return strOutMsg

@@ -13,7 +13,7 @@ Public Class clsString
     ''' <summary>
     ''' cmds(0) is the command name, in Japanese or English, and cmds(1) is the target variable's
     ''' title. Only the two input commands set a message. The other commands return "" on success,
-    ''' and every command returns "" when an exception is swallowed below, such as a missing
+    ''' and every command returns a × line when an exception is caught below, such as a missing
     ''' argument or an out-of-range index.
     ''' </summary>
     Public Function run(ByVal cmds() As String, ByVal cmdText As String) As String
@@ -253,7 +253,9 @@ Public Class clsString
                     ' Only consecutive lines are compared, so sort first to remove all duplicates.
                     ' Two lines count as equal when their first strCmp characters match.
                     For i As Integer = 1 To line.Length
-
+                        ' A separator such as (CRLF) splits at its first character only, so the
+                        ' line breaks left in a piece are removed before it is compared.
+                        line(i - 1) = line(i - 1).Replace(vbCr, "").Replace(vbLf, "")
                         If Mid(prevLine, 1, strCmp) <> Mid(line(i - 1), 1, strCmp) Then
                             val = val & line(i - 1).Replace(vbCr, "").Replace(vbLf, "") & vbCr & vbLf
                         End If
@@ -266,7 +268,7 @@ Public Class clsString
 
             End Select
         Catch ex As Exception
-
+            msg = "× - 失敗 " & ex.Message
         End Try
         Return msg
     End Function

@@ -56,9 +56,9 @@ Public Class clsTBasic
     Public obj As Object
     Private prev_process As System.Diagnostics.Process
 
-    Private Declare Function timeGetTime Lib "winmm.dll" () As Long
-    Declare Function timeBeginPeriod Lib "winmm.dll" (ByVal uPeriod As Long) As Long
-    Declare Function timeEndPeriod Lib "winmm.dll" (ByVal uPeriod As Long) As Long
+    Private Declare Function timeGetTime Lib "winmm.dll" () As UInteger
+    Declare Function timeBeginPeriod Lib "winmm.dll" (ByVal uPeriod As Integer) As Integer
+    Declare Function timeEndPeriod Lib "winmm.dll" (ByVal uPeriod As Integer) As Integer
 
     Public Sub New(ByVal frmParent As frmMenu)
 
@@ -115,8 +115,8 @@ Public Class clsTBasic
 
                 ' A row ending in "_" continues on the next row. The "_" is dropped, the next
                 ' row's text is appended with no space, and i is advanced so the loop still counts
-                ' every row consumed.
-                While Mid(strCode, strCode.Length, 1) = "_"
+                ' every row consumed. The last row has no next row, so its "_" stays.
+                While Mid(strCode, strCode.Length, 1) = "_" And i < iMAX
                     i += 1
                     Me.frmParent.bndTblMaster2.MoveNext()
                     strCode = Mid(strCode, 1, strCode.Length - 1) + Me.frmParent.txtDetail2.Text
@@ -414,7 +414,8 @@ Public Class clsTBasic
                                 strOptions += strHairetu(j) + " "
                             Next
                             Try
-                                prev_process = Process.Start(strHairetu(1), Trim(strOptions))
+                                pi.Arguments = Trim(strOptions)
+                                prev_process = Process.Start(pi)
                                 strResult = "○ - 成功 " & strHairetu(0) & " " & strHairetu(1)
 
                             Catch exp As Exception
@@ -916,6 +917,22 @@ Public Class clsTBasic
         If Not (clsRS232C2_C Is Nothing) Then
             clsRS232C2_C.Dispose()
             clsRS232C2_C = Nothing
+        End If
+        If Not (clsRS232C2_D Is Nothing) Then
+            clsRS232C2_D.Dispose()
+            clsRS232C2_D = Nothing
+        End If
+        If Not (clsRS232C2_E Is Nothing) Then
+            clsRS232C2_E.Dispose()
+            clsRS232C2_E = Nothing
+        End If
+        If Not (clsRS232C2_F Is Nothing) Then
+            clsRS232C2_F.Dispose()
+            clsRS232C2_F = Nothing
+        End If
+        If Not (clsRS232C2_G Is Nothing) Then
+            clsRS232C2_G.Dispose()
+            clsRS232C2_G = Nothing
         End If
         If Not (clsGPIB Is Nothing) Then
             clsGPIB.Dispose()

@@ -3,7 +3,7 @@ Public Class frmDialogResultList
     ''' <summary>
     ''' Elapsed milliseconds from winmm, used only to space redraws during a drag.
     ''' </summary>
-    Private Declare Function timeGetTime Lib "winmm.dll" () As Long
+    Private Declare Function timeGetTime Lib "winmm.dll" () As UInteger
 
     Dim canvas As Bitmap
     Dim g As Graphics
@@ -13,6 +13,10 @@ Public Class frmDialogResultList
     Dim min_x As Double
     Dim max_y As Double
     Dim min_y As Double
+    ''' <summary>
+    ''' The Y range as set_y_axis gave it, from which x/log(y) takes its log10 range on each set_Data.
+    ''' </summary>
+    Dim axis_max_y, axis_min_y As Double
 
     Dim data_set_done As Boolean
 
@@ -75,18 +79,21 @@ Public Class frmDialogResultList
 
         Me.plot_mode = "y"
         Me.scalePlotSize = 1
+        Me.scaleX = 1
+        Me.scaleY = 1
         Call Me.printPlotStatus()
     End Sub
     ''' <summary>
     ''' Int(100 * v) * 0.01 keeps two decimals by flooring. For example, 3.14159 becomes 3.14 and
-    ''' -1.234 becomes -1.24.
+    ''' -1.234 becomes -1.24. The far edges are where plot_Data puts the right and top of the canvas:
+    ''' min + (max - min) / scale, shifted.
     ''' </summary>
     Private Sub printPlotStatus()
         Dim status As String = ""
         Dim total_Xmin As Double = Me.min_x + shiftX
-        Dim total_Xmax As Double = Int(100 * (Me.max_x / Me.scaleX + shiftX)) * 0.01
+        Dim total_Xmax As Double = Int(100 * (Me.min_x + (Me.max_x - Me.min_x) / Me.scaleX + shiftX)) * 0.01
         Dim total_Ymin As Double = Me.min_y - shiftY
-        Dim total_Ymax As Double = Int(100 * (Me.max_y / Me.scaleY - shiftY)) * 0.01
+        Dim total_Ymax As Double = Int(100 * (Me.min_y + (Me.max_y - Me.min_y) / Me.scaleY - shiftY)) * 0.01
 
         status += "total_width: " & ((total_Xmax) - total_Xmin) & " "
         status += "total_height:" & ((total_Ymax) - total_Ymin) & " "
@@ -136,6 +143,8 @@ Public Class frmDialogResultList
     Public Sub setAxisSizeY(ByVal y_range As String)
         Me.min_y = y_range.Split(",")(0)
         Me.max_y = y_range.Split(",")(1)
+        Me.axis_min_y = Me.min_y
+        Me.axis_max_y = Me.max_y
     End Sub
 
     Private Sub picPlot_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles picPlot.SizeChanged
@@ -182,14 +191,13 @@ Public Class frmDialogResultList
                     If splitted.Length > 1 Then
                         dataX = splitted(0).Split(",")
                         dataY = splitted(1).Split(",")
+                        For i As Integer = 0 To dataY.Length - 1
+                            dataY(i) = Math.Log10(dataY(i))
+                        Next
                     End If
-                    For i As Integer = 0 To dataY.Length - 1
-                        dataY(i) = Math.Log10(dataY(i))
-                    Next
-                    ' The axis range is converted in place, so it must hold the linear range when
-                    ' this runs.
-                    Me.min_y = Math.Log10(Me.min_y)
-                    Me.max_y = Math.Log10(Me.max_y)
+                    ' The axis range is taken from the linear range that set_y_axis gave.
+                    Me.min_y = Math.Log10(Me.axis_min_y)
+                    Me.max_y = Math.Log10(Me.axis_max_y)
                     rdbtn_xy.Checked = True
             End Select
             Me.data_set_done = True
@@ -212,6 +220,9 @@ Public Class frmDialogResultList
     ''' Each redraw starts again from the background image instead of erasing old strokes.
     ''' </summary>
     Public Sub plot_Data()
+        Dim shown As Image = Me.picPlot.Image
+        If Me.g IsNot Nothing Then Me.g.Dispose()
+        If Me.p IsNot Nothing Then Me.p.Dispose()
         Me.canvas = My.Resources.graph_background
         Me.g = Graphics.FromImage(canvas)
         Me.p = New Pen(Color.Black, Me.scalePlotSize)
@@ -228,8 +239,10 @@ Public Class frmDialogResultList
                     min_ytmp = Me.min_y - Me.shiftY
                     max_ytmp = Me.max_y - Me.shiftY
 
-                    ' Draws Length - 1 segments, so a single value draws nothing.
+                    ' Draws Length - 1 segments, so a single value draws nothing. A value with no
+                    ' log10 (zero or below) has no point, so the segments that touch it are left out.
                     For i As Integer = 0 To dataY.Length - 2
+                        If Double.IsNaN(CDbl(dataY(i)) + CDbl(dataY(i + 1))) OrElse Double.IsInfinity(CDbl(dataY(i)) + CDbl(dataY(i + 1))) Then Continue For
                         ' The + 0.5 centres each point in its slot. With 4 values on a 200 px
                         ' canvas, x = 25, 75, 125, 175.
                         Me.x1 = Me.scaleX * Me.canvas.Width * (i + 0.5 - min_xtmp) / (max_xtmp - min_xtmp)
@@ -242,6 +255,7 @@ Public Class frmDialogResultList
                     Next
                 Case "x/y", "x/log(y)"
                     For i As Integer = 0 To dataY.Length - 1
+                        If Double.IsNaN(CDbl(dataY(i))) OrElse Double.IsInfinity(CDbl(dataY(i))) Then Continue For
 
                         min_xtmp = Me.min_x + Me.shiftX
                         max_xtmp = Me.max_x + Me.shiftX
@@ -259,6 +273,7 @@ Public Class frmDialogResultList
             End Select
         End If
         Me.picPlot.Image = Me.canvas
+        If shown IsNot Nothing Then shown.Dispose()
         Call printPlotStatus()
     End Sub
 

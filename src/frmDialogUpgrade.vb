@@ -36,6 +36,7 @@ Public Class frmDialogUpgrade
             System.IO.File.Move(strExe, strPrev)
         Catch ex As Exception
             MsgBox(ex.Message)
+            Me.Text = "ActiveCompassを最新版に更新する"
             Return
         End Try
 
@@ -44,6 +45,7 @@ Public Class frmDialogUpgrade
         Catch ex As Exception
             MsgBox(ex.Message)
             System.IO.File.Move(strPrev, strExe)
+            Me.Text = "ActiveCompassを最新版に更新する"
             Return
         End Try
 
@@ -74,6 +76,7 @@ Public Class frmDialogUpgrade
             System.IO.File.Move(strExe, strPrev)
         Catch ex As Exception
             MsgBox(ex.Message)
+            Me.Text = "ActiveCompassを最新版に更新する"
             Return
         End Try
 
@@ -82,6 +85,7 @@ Public Class frmDialogUpgrade
         Catch ex As Exception
             MsgBox(ex.Message)
             System.IO.File.Move(strPrev, strExe)
+            Me.Text = "ActiveCompassを最新版に更新する"
             Return
         End Try
 

@@ -22,8 +22,8 @@ Module modPublic
     Public scr As Screen
 
     ''' <summary>
-    ''' Monitor 2 means whichever of the first two screens is not primary. With only one screen, scr
-    ''' keeps its previous value, which is Nothing if nothing set it before.
+    ''' Monitor 2 means whichever of the first two screens is not primary. With only one screen, it
+    ''' is the primary screen.
     ''' </summary>
     Public Sub setScreen(ByVal position As String)
 
@@ -39,6 +39,8 @@ Module modPublic
                     Else
                         scr = Screen.AllScreens(0)
                     End If
+                Else
+                    scr = Screen.PrimaryScreen
                 End If
             Case "monitor2_right_bottom", "monitor2_right_top", "monitor2_left_bottom", "monitor2_left_top", "monitor2_center"
                 If Screen.AllScreens.Length > 1 Then
@@ -47,6 +49,8 @@ Module modPublic
                     Else
                         scr = Screen.AllScreens(0)
                     End If
+                Else
+                    scr = Screen.PrimaryScreen
                 End If
             Case "タスクバー"
                 scr = Screen.PrimaryScreen
@@ -154,7 +158,7 @@ Module modPublic
     End Sub
 
     ''' <summary>
-    ''' cn must be closed on entry and is closed again after a successful query.
+    ''' cn must be closed on entry and is closed again after the query, whether or not it succeeds.
     ''' </summary>
     Public Function queryCommandAfterOpen(ByVal cmd As String, ByRef cn As OleDbConnection) As String
 
@@ -167,6 +171,9 @@ Module modPublic
             End Using
             cn.Close()
         Catch ex As Exception
+            If cn.State = ConnectionState.Open Then
+                cn.Close()
+            End If
             Throw New Exception("queryCommandAfterOpen関数 で下記のエラーが発生しました。" & vbNewLine & "(SQL：" & cmd & ")" & vbNewLine & "(cn：" & cn.ConnectionString & ")" & vbNewLine & vbNewLine & ex.Message)
         End Try
 
@@ -225,12 +232,11 @@ Module modPublic
 
     Public Sub moveFile(ByVal prev As String, ByVal target As String)
 
-        ' The target is removed first because File.Move fails on an existing target. It is removed
-        ' even when prev does not exist.
-        deleteFile(target)
-
+        ' The target is removed first because File.Move fails on an existing target. It is kept
+        ' when prev does not exist.
         Try
             If System.IO.File.Exists(prev) = True Then
+                deleteFile(target)
                 File.Move(prev, target)
             Else
                 Throw New Exception("moveFile関数 で下記のエラーが発生しました。" & vbNewLine & "(prev：" & prev & ")" & vbNewLine & "(target：" & target & ")" & vbNewLine & vbNewLine & "ファイルが存在しません。")
@@ -244,11 +250,10 @@ Module modPublic
     Public Sub copyFile(ByVal prev As String, ByVal target As String)
 
         ' File.Copy without overwrite fails on an existing target, so the target is deleted first,
-        ' even if prev is missing.
-        deleteFile(target)
-
+        ' unless prev is missing.
         Try
             If System.IO.File.Exists(prev) = True Then
+                deleteFile(target)
                 File.Copy(prev, target)
             Else
                 Throw New Exception("copyFile関数 で下記のエラーが発生しました。" & vbNewLine & "(prev：" & prev & ")" & vbNewLine & "(target：" & target & ")" & vbNewLine & vbNewLine & "ファイルが存在しません。")

@@ -18,17 +18,17 @@
 #include <X11/extensions/XTest.h>
 
 /* ---- winmm ---- */
-long long timeGetTime(void)
+unsigned int timeGetTime(void)
 {
     struct timespec ts;
     clock_gettime(CLOCK_MONOTONIC, &ts);
-    return (long long)ts.tv_sec * 1000 + ts.tv_nsec / 1000000;
+    return (unsigned int)((long long)ts.tv_sec * 1000 + ts.tv_nsec / 1000000);
 }
-long long timeBeginPeriod(long long period) { (void)period; return 0; }
-long long timeEndPeriod(long long period) { (void)period; return 0; }
+unsigned int timeBeginPeriod(unsigned int period) { (void)period; return 0; }
+unsigned int timeEndPeriod(unsigned int period) { (void)period; return 0; }
 
 /* ---- kernel32 ---- */
-void Sleep(long long ms) { usleep((useconds_t)ms * 1000); }
+void Sleep(unsigned int ms) { usleep((useconds_t)ms * 1000); }
 
 /* A handle is the file descriptor plus HANDLE_BASE, so that a handle never opened (0) is not a descriptor. */
 #define HANDLE_BASE 0x10000

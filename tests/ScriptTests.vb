@@ -6,13 +6,15 @@ Public Class ScriptTests
     <Fact>
     Public Sub CalculationStoresTheValueAndLeavesItOnAnExpressionEvalCannotRead()
         Using h As New Harness(Harness.Program("[初期設定]", "計算 ($a) 4", "[t]", "計算 ($x) $a + 2 * 3", "計算 ($y) ($x - 4) ^ 2 / 2",
-                                               "calculation ($z) 5", "calculation ($z) 1 +"))
+                                               "calculation ($z) 5", "calculation ($z) 1 +", "設定 ($last) 7_"))
             h.Start(Sub()
                         h.RunTitle("t")
                         Assert.Equal("10", h.Value("$x"))
                         Assert.Equal("18", h.Value("$y"))
                         Assert.Equal("5", h.Value("$z"))
                         Assert.Contains(h.Messages, Function(m) m.StartsWith("× - 失敗 calculation"))
+                        ' The last row has no row to continue on: it runs as it stands.
+                        Assert.Equal("7_", h.Value("$last"))
                     End Sub)
         End Using
     End Sub

@@ -53,11 +53,23 @@ Public Class SerialTests
         End Sub
     End Class
 
+    ''' <summary>How many descriptors of this process are open on the file.</summary>
+    Private Shared Function OpenCount(ByVal file As String) As Integer
+        Dim psi As New ProcessStartInfo("find", "-L /proc/" & Process.GetCurrentProcess().Id & "/fd -samefile " & file) With {
+            .UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True}
+        Using find = Process.Start(psi)
+            Return find.StandardOutput.ReadToEnd().Split({vbLf}, StringSplitOptions.RemoveEmptyEntries).Length
+        End Using
+    End Function
+
     <Fact>
     Public Sub Rs232cWritesAndReadsThroughTheNativeStandIn()
         Using h As New Harness(""), line As New Line(h.dir, "rs")
+            Dim plain = Path.Combine(h.dir, "plain.txt")
+            File.WriteAllText(plain, "")
             h.WriteCompass(Harness.Program("[open]", "RS232C.open " & line.A, "[write]", "RS232C.write AT(CR)", "[read]", "RS232C.受信 ($v)",
-                                           "[close]", "RS232C.close", "[missing]", "RS232C.開始 " & h.dir & "/none"))
+                                           "[close]", "RS232C.close", "[missing]", "RS232C.開始 " & h.dir & "/none",
+                                           "[plain]", "RS232C.開始 " & plain))
             h.Start(Sub()
                         h.RunTitle("open")
                         h.RunTitle("write")
@@ -67,11 +79,16 @@ Public Class SerialTests
                         line.Write("OK")
                         Harness.Pump(200)
                         h.RunTitle("read")
-                        Assert.Equal("OK", h.Value("$v").TrimEnd(ChrW(0)))
-                        Assert.Contains(h.Messages, Function(m) m.StartsWith("○ - 成功 (RS232C.受信 ($v)) : OK"))
+                        Assert.Equal("OK", h.Value("$v"))
+                        Assert.Contains("○ - 成功 (RS232C.受信 ($v)) : OK", h.Messages)
                         h.RunTitle("close")
+                        h.RunTitle("read")
+                        Assert.Contains("× - 失敗 (RS232C.受信 ($v))", h.Messages)
                         h.RunTitle("missing")
                         Assert.Contains("× - 失敗 (RS232C.開始 " & h.dir & "/none)", h.Messages)
+                        h.RunTitle("plain")
+                        Assert.Contains("× - 失敗 (RS232C.開始 " & plain & ")", h.Messages)
+                        Assert.Equal(0, OpenCount(plain))
                     End Sub)
         End Using
     End Sub
@@ -80,7 +97,8 @@ Public Class SerialTests
     Public Sub SerialAndSerialAEachUseTheirOwnPort()
         Using h As New Harness(""), line As New Line(h.dir, "s"), lineA As New Line(h.dir, "a")
             h.WriteCompass(Harness.Program("[t]", "Serial.open " & line.A & " 9600 8 0 1", "SerialA.開始 " & lineA.A,
-                                           "Serial.write ping(LF)", "SerialA.送信 pingA(LF)", "[read]", "Serial.read ($v)", "SerialA.受信 ($w)", "Serial.close", "SerialA.close"))
+                                           "Serial.write ping(LF)", "SerialA.送信 pingA(LF)", "[read]", "Serial.read ($v)", "SerialA.受信 ($w)", "Serial.close", "SerialA.close",
+                                           "[d]", "SerialD.open " & line.A & " 9600 8 0 1"))
             h.Start(Sub()
                         h.RunTitle("t")
                         Assert.Equal("ping" & vbLf, line.Read(5))
@@ -90,7 +108,10 @@ Public Class SerialTests
                         h.RunTitle("read")
                         Assert.Equal("pong", h.Value("$v"))
                         Assert.Equal("pongA", h.Value("$w"))
+                        h.RunTitle("d")
+                        Assert.Equal(1, OpenCount(line.A))
                     End Sub)
+            Assert.Equal(0, OpenCount(line.A))
         End Using
     End Sub
 

@@ -12,6 +12,7 @@ Public Class StringTests
             "設定 ($line) x(LF)y(LF)z", "行取得 ($line) (LF) 2",
             "分割 ($part) p,q,r , 1",
             "設定 ($dup) a1(LF)a2(LF)b1", "detele_overlap_line ($dup) (LF) 1",
+            "設定 ($crlf) a(CRLF)a(CRLF)b", "重複行の削除 ($crlf) (CRLF) 1", "行取得 ($none) (LF) 9",
             "connect ($c) 1,2 , x,y ,"))
             h.Start(Sub()
                         h.RunTitle("t")
@@ -24,6 +25,8 @@ Public Class StringTests
                         Assert.Equal("y", h.Value("$line"))
                         Assert.Equal("q", h.Value("$part"))
                         Assert.Equal("a1" & vbCrLf & "b1" & vbCrLf, h.Value("$dup"))
+                        Assert.Equal("a" & vbCrLf & "b" & vbCrLf, h.Value("$crlf"))
+                        Assert.Contains(h.Messages, Function(m) m.StartsWith("× - 失敗 "))
                         Assert.Equal("1 x" & vbCrLf & "2 y" & vbCrLf, h.Value("$c"))
                     End Sub)
         End Using
