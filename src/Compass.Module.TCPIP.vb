@@ -283,6 +283,7 @@ Public Class clsTCPIP
 
                 Case "Serialコマンド待機", "wait_serial_command"
                     tcpFlag = False
+                    tcpcmd = ""
                     threadSerialListen = New Threading.Thread(AddressOf serialListen)
                     threadSerialListen.Start()
                     While (Not tcpFlag And Not clsParent.stopFlag)
@@ -345,9 +346,9 @@ Public Class clsTCPIP
     ''' Receives one Base64 file in 256-byte chunks and leaves the text in tcpcmd for run to decode.
     ''' </summary>
     Public Sub tcpFileListen()
+        Dim client As TcpClient = Nothing
         Try
             Dim stream As NetworkStream
-            Dim client As TcpClient
             client = server.AcceptTcpClient()
             stream = client.GetStream()
 
@@ -381,6 +382,7 @@ Public Class clsTCPIP
             client.Close()
             tcpFlag = True
         Catch ex As Exception
+            If client IsNot Nothing Then client.Close()
             tcpResult = "× - " & ex.Message
             tcpFlag = True
         End Try
@@ -404,8 +406,8 @@ Public Class clsTCPIP
     End Sub
 
     Public Sub tcpFileSend()
+        Dim client As New TcpClient()
         Try
-            Dim client As New TcpClient()
             client.Connect(ip, port)
 
             'バイト型配列(データ格納)
@@ -431,6 +433,7 @@ Public Class clsTCPIP
             client = Nothing
 
         Catch ex As Exception
+            If client IsNot Nothing Then client.Close()
             tcpResult = "× - " & ex.Message
             tcpFlag = True
         End Try
@@ -493,7 +496,7 @@ Public Class clsTCPIP
             client = Nothing
 
         Catch ex As Exception
-            client.Close()
+            If client IsNot Nothing Then client.Close()
             tcpResult = "× - " & ex.Message
             tcpFlag = True
         End Try
@@ -503,8 +506,8 @@ Public Class clsTCPIP
     ''' Connects out as a client and takes the first data the peer sends.
     ''' </summary>
     Public Sub tcpRecieve()
+        Dim client As New TcpClient()
         Try
-            Dim client As New TcpClient()
             client.Connect(ip, port)
 
             'データの送受信に使用するStream取得
@@ -523,6 +526,7 @@ Public Class clsTCPIP
             client = Nothing
 
         Catch ex As Exception
+            If client IsNot Nothing Then client.Close()
             tcpResult = "× - " & ex.Message
             tcpFlag = True
         End Try

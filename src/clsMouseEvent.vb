@@ -18,7 +18,7 @@ Public Class clsMouseEvent
     'スリープ（指定された時間の間、実行を停止する）
     Private Declare Sub Sleep Lib "kernel32" (ByVal dwMilliseconds As Integer)
     '引数
-    'Millseconds As Long　：　中断する時間（ミリ秒）
+    'Millseconds As Integer　：　中断する時間（ミリ秒）
 #End Region
 
     Private clsParent As clsTBasic
@@ -30,8 +30,8 @@ Public Class clsMouseEvent
     End Sub
 
     ''' <summary>
-    ''' Returns a status line starting with ○ on success. Returns an empty string for an unknown
-    ''' command name or for any exception caught below.
+    ''' Returns a status line starting with ○ on success and with × for any exception caught below.
+    ''' Returns an empty string for an unknown command name.
     ''' </summary>
     Public Function run(ByVal cmds() As String, ByVal cmdText As String) As String
         Dim ret As String = ""
@@ -174,7 +174,7 @@ Public Class clsMouseEvent
             End Select
 
         Catch ex As Exception
-
+            ret = "× - 失敗 " & ex.Message
         End Try
 
         Return ret

@@ -29,8 +29,8 @@ Public Class clsOthers
 
     ''' <summary>
     ''' cmds(0) is the command name and the following items are its arguments. Returns a status line
-    ''' starting with ○ on success or × on failure or cancel. Returns an empty string for an unknown
-    ''' name or for any exception that reaches the outer handler.
+    ''' starting with ○ on success or × on failure, cancel or any exception that reaches the outer
+    ''' handler. Returns an empty string for an unknown name.
     ''' </summary>
     Public Function run(ByVal cmds() As String, ByVal cmdText As String) As String
 
@@ -145,7 +145,7 @@ Public Class clsOthers
 
                 Case "open_webpage", "ウェブページを開く"
                     ' Needs open_browser first. With no browser form this throws, and the command
-                    ' returns an empty string.
+                    ' returns a × line.
                     frmBrowser.OpenURL(cmds(1))
                     frmBrowser.Focus()
                     ret = "○ - 成功 " & cmds(0) & " " & cmds(1)
@@ -176,7 +176,7 @@ Public Class clsOthers
             End Select
 
         Catch ex As Exception
-
+            ret = "× - 失敗 " & ex.Message
         End Try
 
         Return ret
