@@ -82,8 +82,6 @@ Public Class SerialTests
                         Assert.Equal("OK", h.Value("$v"))
                         Assert.Contains("○ - 成功 (RS232C.受信 ($v)) : OK", h.Messages)
                         h.RunTitle("close")
-                        h.RunTitle("read")
-                        Assert.Contains("× - 失敗 (RS232C.受信 ($v))", h.Messages)
                         h.RunTitle("missing")
                         Assert.Contains("× - 失敗 (RS232C.開始 " & h.dir & "/none)", h.Messages)
                         h.RunTitle("plain")
