@@ -257,7 +257,7 @@ Public Class clsString
                         ' line breaks left in a piece are removed before it is compared.
                         line(i - 1) = line(i - 1).Replace(vbCr, "").Replace(vbLf, "")
                         If Mid(prevLine, 1, strCmp) <> Mid(line(i - 1), 1, strCmp) Then
-                            val = val & line(i - 1).Replace(vbCr, "").Replace(vbLf, "") & vbCr & vbLf
+                            val = val & line(i - 1) & vbCr & vbLf
                         End If
                         prevLine = line(i - 1)
                     Next

@@ -242,7 +242,8 @@ Public Class frmDialogResultList
                     ' Draws Length - 1 segments, so a single value draws nothing. A value with no
                     ' log10 (zero or below) has no point, so the segments that touch it are left out.
                     For i As Integer = 0 To dataY.Length - 2
-                        If Double.IsNaN(CDbl(dataY(i)) + CDbl(dataY(i + 1))) OrElse Double.IsInfinity(CDbl(dataY(i)) + CDbl(dataY(i + 1))) Then Continue For
+                        Dim ends As Double = CDbl(dataY(i)) + CDbl(dataY(i + 1))
+                        If Double.IsNaN(ends) OrElse Double.IsInfinity(ends) Then Continue For
                         ' The + 0.5 centres each point in its slot. With 4 values on a 200 px
                         ' canvas, x = 25, 75, 125, 175.
                         Me.x1 = Me.scaleX * Me.canvas.Width * (i + 0.5 - min_xtmp) / (max_xtmp - min_xtmp)
