@@ -52,8 +52,8 @@ Public Class clsTBasic
     Public stopFlag As Boolean = False
 
     Public prevEventTime As Long
-    Public t As System.Type
-    Public obj As Object
+    Public scriptControlType As System.Type
+    Public scriptControl As Object
     Private prev_process As System.Diagnostics.Process
 
     Private Declare Function timeGetTime Lib "winmm.dll" () As UInteger
@@ -67,9 +67,9 @@ Public Class clsTBasic
         Me.frmParent = frmParent
         '計算式を評価するためのスクリプトコントロールの準備
         ' If no class answers the ProgID, CreateObject throws, so construction fails.
-        obj = CreateObject("MSScriptControl.ScriptControl")
-        t = obj.GetType()
-        t.InvokeMember("Language", BindingFlags.SetProperty, Nothing, obj, New Object() {"vbscript"})
+        scriptControl = CreateObject("MSScriptControl.ScriptControl")
+        scriptControlType = scriptControl.GetType()
+        scriptControlType.InvokeMember("Language", BindingFlags.SetProperty, Nothing, scriptControl, New Object() {"vbscript"})
 
         'マルチスレッドタイマーの計測分解能の変更
         timeBeginPeriod(1)   '//  分解能を１ｍｓにする
@@ -242,7 +242,7 @@ Public Class clsTBasic
                             ' VBScript Eval runs the expression. A result that does not convert to
                             ' Double throws and is reported as a failure, and the variable is left
                             ' unchanged.
-                            calcDouble = t.InvokeMember("Eval", BindingFlags.InvokeMethod, Nothing, obj, New Object() {strCode_calc})
+                            calcDouble = scriptControlType.InvokeMember("Eval", BindingFlags.InvokeMethod, Nothing, scriptControl, New Object() {strCode_calc})
                             ' Parentheses are stripped from the target, so "($x)" is stored as
                             ' "$x".
                             setValue(strHairetu(1).Replace("(", "").Replace(")", ""), calcDouble)
@@ -339,7 +339,7 @@ Public Class clsTBasic
                         If flagParameter = 0 Then
                             Try
                                 Dim calcParameter As String = strCodeSplit(1)
-                                flagParameter = t.InvokeMember("Eval", BindingFlags.InvokeMethod, Nothing, obj, New Object() {calcParameter})
+                                flagParameter = scriptControlType.InvokeMember("Eval", BindingFlags.InvokeMethod, Nothing, scriptControl, New Object() {calcParameter})
 
                             Catch e As Exception
 
@@ -970,12 +970,12 @@ Public Class clsTBasic
             clsOthers1.Dispose()
             clsOthers1 = Nothing
         End If
-        If Not (t Is Nothing) Then
-            t = Nothing
+        If Not (scriptControlType Is Nothing) Then
+            scriptControlType = Nothing
         End If
 
-        If Not (obj Is Nothing) Then
-            obj = Nothing
+        If Not (scriptControl Is Nothing) Then
+            scriptControl = Nothing
         End If
         ' Pairs with timeBeginPeriod(1) in the constructor; the two calls must stay matched.
         timeEndPeriod(1)
