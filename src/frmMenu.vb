@@ -125,21 +125,15 @@ Public Class frmMenu
         End If
 
         'メニュー画面表示位置
-        Dim dm As String
-        dm = If(language <> "jpn", "display_position", "表示位置")
-        keyPos = dm
+        keyPos = If(language <> "jpn", "display_position", "表示位置")
         If frmParent.getCompassValue(keyPos) <> "" Then
             setScreen(frmParent.getCompassValue(keyPos).Split(" ")(0))
         End If
 
         'メニュー画面サイズ
-        Dim st As String
-        st = If(language <> "jpn", "set_size", "サイズ設定")
-        keySize = st
+        keySize = If(language <> "jpn", "set_size", "サイズ設定")
 
-        Dim mx As String
-        mx = If(language <> "jpn", "max", "最大")
-        keyTitle = mx
+        keyTitle = If(language <> "jpn", "max", "最大")
         If frmParent.getCompassValue(keySize) <> "" Then
             If frmParent.getCompassValue(keySize).Split(" ")(0) = keyTitle Then
                 Me.Width = scr.WorkingArea.Width
@@ -154,26 +148,21 @@ Public Class frmMenu
         End If
 
         '表示位置
-        dm = If(language <> "jpn", "display_position", "表示位置")
-        keyPos = dm
+        keyPos = If(language <> "jpn", "display_position", "表示位置")
         If frmParent.getCompassValue(keyPos) <> "" Then
             setFormLocation(Me, frmParent.getCompassValue(keyPos).Split(" ")(0))
         End If
 
         '記録フォームサイズ
-        st = If(language <> "jpn", "set_record_form_size", "記録フォームサイズ設定")
-        keySize = st
+        keySize = If(language <> "jpn", "set_record_form_size", "記録フォームサイズ設定")
         If frmParent.getCompassValue(keySize) <> "" Then
             frmChild.Size = New Size(frmParent.getCompassValue(keySize).Split(" ")(0), frmParent.getCompassValue(keySize).Split(" ")(1))
         End If
 
         '記録フォーム表示
-        dm = If(language <> "jpn", "display_record_form", "記録フォーム表示")
-        st = If(language <> "jpn", " - record", " - 記録")
-        mx = If(language <> "jpn", "center", "中央")
-        keyPos = dm
-        keyTitle = st
-        Dim keyPosCnt = mx
+        keyPos = If(language <> "jpn", "display_record_form", "記録フォーム表示")
+        keyTitle = If(language <> "jpn", " - record", " - 記録")
+        Dim keyPosCnt = If(language <> "jpn", "center", "中央")
         If frmParent.getCompassValue(keyPos) <> "" Then
             frmChild.Text = frmParent.compassTitle & keyTitle
             frmChild.Visible = True
@@ -192,10 +181,9 @@ Public Class frmMenu
         End If
 
         '常に手前に表示
-        dm = If(language <> "jpn", "always_top", "常に手前に表示")
-        st = If(language <> "jpn", "yes", "○")
-        keyPos = dm
-        keyTitle = st
+        keyPos = If(language <> "jpn", "always_top", "常に手前に表示")
+        keyTitle = If(language <> "jpn", "yes", "○")
+
         If frmParent.getCompassValue(keyPos) = keyTitle Then
             Me.TopMost = True
             frmChild.TopMost = True
