@@ -11,10 +11,10 @@ Public Class clsImage
         Me.clsParent = clsParent
     End Sub
 
-    Public Function run(cmds As [String](), cmdText As [String]) As [String]
-        Dim ret As [String] = ""
+    Public Function run(cmds As String(), cmdText As String) As String
+        Dim ret As String = ""
         Try
-            Dim myFolder As [String]
+            Dim myFolder As String
             ' A colon is taken to mean an absolute path with a drive letter. Anything else is
             ' resolved under compassDir. Quotes are stripped in both cases.
             If cmds(1).Contains(":") Then
@@ -22,7 +22,7 @@ Public Class clsImage
             Else
                 myFolder = System.IO.Path.Combine(clsParent.frmParent.frmParent.compassDir, cmds(1).Replace("""", ""))
             End If
-            Dim myFileName As [String]
+            Dim myFileName As String
             Dim myFormat As System.Drawing.Imaging.ImageFormat
             Select Case cmds(2)
                 Case "時刻", "time"
@@ -42,7 +42,7 @@ Public Class clsImage
                     Next
                 Case "連番１桁", "連番２桁", "連番３桁", "連番４桁"
                     ' The third character of the mode gives the width, so "連番３桁" yields "000".
-                    Dim digitStr As [String] = Mid("0000", 1, CInt(Mid(cmds(2), 3, 1)))
+                    Dim digitStr As String = Mid("0000", 1, CInt(Mid(cmds(2), 3, 1)))
                     ' Str puts a leading space before positive numbers, hence the Trim. The zeros
                     ' kept are the width minus the digit count, so width 3 with 7 gives "007".
                     myFileName = System.IO.Path.Combine(myFolder, "pic" & Mid(digitStr, 1, digitStr.Length - Trim(Str(1)).Length) & 1 & "." & cmds(3))
@@ -93,7 +93,7 @@ Public Class clsImage
             End Select
 
         Catch ex As Exception
-            Throw (ex)
+            Throw ex
         End Try
 
         ' This is always empty. The command produces no status text.

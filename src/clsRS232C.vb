@@ -14,8 +14,8 @@ Public Class clsRS232C
         Me.clsParent = clsParent
     End Sub
 
-    Public Function run(cmds As [String](), cmdText As [String]) As [String]
-        Dim ret As [String] = ""
+    Public Function run(cmds As String(), cmdText As String) As String
+        Dim ret As String = ""
         Dim myResult As Boolean = True
         Try
             Select Case cmds(0)
@@ -109,7 +109,7 @@ Public Class clsRS232C
                 End If
             End If
         Catch ex As Exception
-            Throw (ex)
+            Throw ex
         End Try
 
         Return ret

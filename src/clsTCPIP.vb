@@ -306,7 +306,7 @@ Public Class clsTCPIP
                     Dim fs As New System.IO.FileStream(filename, System.IO.FileMode.Open, System.IO.FileAccess.Read)
                     ' Upper bound Length - 1 gives exactly fs.Length bytes; an empty file gives an
                     ' empty array and an empty Base64 string.
-                    Dim bs As Byte() = New [Byte](fs.Length - 1) {}
+                    Dim bs As Byte() = New Byte(fs.Length - 1) {}
                     Dim n As Long = fs.Read(bs, 0, fs.Length)
                     fs.Close()
 
@@ -413,7 +413,7 @@ Public Class clsTCPIP
             'バイト型配列(データ格納)
             '文字列をコンストラクタに渡す
             Dim sendString As String = tcpcmd
-            Dim sendBytes As [Byte]()
+            Dim sendBytes As Byte()
             If (UTF8flag) Then
                 sendBytes = Encoding.UTF8.GetBytes(sendString)
             Else
@@ -450,7 +450,7 @@ Public Class clsTCPIP
 
             ' VB array bounds are inclusive, so the buffer holds tcp_Listen_data_length + 1 bytes
             ' (101 by default), and one Read returns at most that many.
-            Dim bytes() As Byte = New [Byte](tcp_Listen_data_length) {}
+            Dim bytes() As Byte = New Byte(tcp_Listen_data_length) {}
             Dim len As Integer = stream.Read(bytes, 0, bytes.Length)
             ' Received bytes are decoded as ASCII, so any byte above 127 becomes "?".
             Dim str As String = Encoding.ASCII.GetString(bytes, 0, len)
@@ -474,7 +474,7 @@ Public Class clsTCPIP
             'バイト型配列(データ格納)
             '文字列をコンストラクタに渡す
             Dim sendString As String = If(triggerFlag, My.Computer.Name, tcpcmd)
-            Dim sendBytes As [Byte]()
+            Dim sendBytes As Byte()
             If (UTF8flag) Then
                 sendBytes = Encoding.UTF8.GetBytes(sendString)
             Else
@@ -515,7 +515,7 @@ Public Class clsTCPIP
 
             ' One Read takes at most 3001 bytes, and whatever has arrived by then is the whole
             ' command.
-            Dim bytes() As Byte = New [Byte](3000) {}
+            Dim bytes() As Byte = New Byte(3000) {}
             Dim len As Integer = stream.Read(bytes, 0, bytes.Length)
             Dim str As String = Encoding.ASCII.GetString(bytes, 0, len)
             tcpResult = "○ - " & "コマンド受信に成功" & " """ & str & """ ← [" & ip & ":" & port & "]"
@@ -545,7 +545,7 @@ Public Class clsTCPIP
             'データの送受信に使用するStream取得
             Dim stream As NetworkStream = client_datarecieve.GetStream()
 
-            Dim bytes() As Byte = New [Byte](3000) {}
+            Dim bytes() As Byte = New Byte(3000) {}
             Dim len As Integer = stream.Read(bytes, 0, bytes.Length)
             ' Read gives 0 once the peer has closed; the connection is closed too, so the next
             ' read_data connects again.
