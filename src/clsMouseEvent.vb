@@ -95,7 +95,6 @@ Public Class clsMouseEvent
 
                     '起動直後の押した状態からマウス離すまで待機
                     Dim mouseFlag As Boolean = True
-                    Dim tm As Long = timeGetTime()
                     ' Once any button has been seen down, clickFlag stays True, and the loop ends
                     ' on the first pass where no button is down. A button already held when the
                     ' command starts counts as that press, so releasing it ends the wait.
@@ -146,11 +145,9 @@ Public Class clsMouseEvent
 
                     '起動直後の押した状態からマウス離すまで待機
                     Dim mouseFlag As Boolean = True
-                    Dim tm As Long = timeGetTime()
-                    Dim clickFlag As Boolean = False
-                    Dim reverseClickFlag As Boolean = False
 
                     Do While mouseFlag
+
                         ' Ends as soon as any button is down, including one already held when the
                         ' command starts. No release is awaited.
                         If (System.Windows.Forms.Control.MouseButtons And Windows.Forms.MouseButtons.Left) = MouseButtons.Left Then

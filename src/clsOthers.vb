@@ -160,9 +160,9 @@ Public Class clsOthers
                     '変数名がマスタ保存対象の場合、フィルタをかけないとインサートタイミングがわからない
                     clsParent.frmParent.bndTblMaster3.Filter = "bunrui = 'val' AND title = '" & varName.Replace("'", "''") & "'"
 
-                    Dim value As String = ""
-                    value = (frmBrowser.getSource(cmds(1)))
+                    Dim value As String = frmBrowser.getSource(cmds(1))
                     clsParent.setValue(varName, value)
+
 
                     ret = "○ - 成功 " & cmds(0) & " " & cmds(1)
 

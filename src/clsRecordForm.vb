@@ -13,8 +13,8 @@ Public Class clsRecordForm
         Dim strOutMsg As String = ""
         ' Any exception, such as a missing argument, ends the command with a × line.
         Try
-            Dim strCmd As String = cmds(0)
-            Select Case strCmd
+            Select Case cmds(0)
+
                 Case "記録", "record"   '記録
 
                     Dim strData As String = ""
@@ -29,7 +29,7 @@ Public Class clsRecordForm
                         strTemp = Replace(strTemp, "(CRLF)", vbCrLf)
                         ' Arguments are joined with no separator, so {"record","x","y"} records
                         ' "xy". With no arguments an empty line is still added.
-                        strData = strData & strTemp & ""
+                        strData = strData & strTemp
                     Next
 
                     clsParent.frmParent.frmChild.lstResults.Items.Add(strData)

@@ -102,7 +102,7 @@ Public Class clsString
                         line = line.Replace("(TAB)", vbTab).Replace("(CR)", vbCr).Replace("(LF)", vbLf).Replace("(CRLF)", vbCrLf)
                         ' Arguments are joined with no separator. For example, "a", "(TAB)", "b"
                         ' gives "a" & vbTab & "b".
-                        result = result & line & ""
+                        result = result & line
                     Next
                     Me.clsParent.setValue(title, result)
 

@@ -598,7 +598,7 @@ Public Class clsTBasic
                             buf = Replace(buf, "(CR)", vbCr)
                             buf = Replace(buf, "(LF)", vbLf)
                             buf = Replace(buf, "(CRLF)", vbCrLf)
-                            ret += buf + ""
+                            ret += buf
                         Next
 
                         Me.frmParent.statuslabel1.Text = ret

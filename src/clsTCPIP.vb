@@ -39,7 +39,6 @@ Public Class clsTCPIP
     Public tcp_localTCP_Flag As Boolean
     Public tcpResult As String
 
-    Private stream As NetworkStream
     ''' <summary>
     ''' Outlives a single step so that read_data can keep reading from one open connection.
     ''' </summary>
@@ -307,7 +306,8 @@ Public Class clsTCPIP
                     ' Upper bound Length - 1 gives exactly fs.Length bytes; an empty file gives an
                     ' empty array and an empty Base64 string.
                     Dim bs As Byte() = New Byte(fs.Length - 1) {}
-                    Dim n As Long = fs.Read(bs, 0, fs.Length)
+                    fs.Read(bs, 0, fs.Length)
+
                     fs.Close()
 
                     tcpcmd = Convert.ToBase64String(bs)

@@ -335,8 +335,6 @@ Public Class frmDialogResultList
             If rdbtn_x.Checked Or rdbtn_xy.Checked Then
                 If dragLeftFlag Then
 
-                End If
-                If dragLeftFlag Then
                     ' Converts pixels dragged into axis units. With range 0..10, width 200 and
                     ' scaleX 1, a 20 px drag to the left shifts by 1.
                     Me.shiftX = Me.prev_shiftX + 1 / (Me.scaleX) * (max_x - min_x) * (dragStartX - mouseX) / picPlot.Width

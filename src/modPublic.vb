@@ -282,11 +282,8 @@ Module modPublic
 
     Public Sub getFileHTTP(ByVal target As String, ByVal local As String, ByVal user As String, ByVal pswd As String)
 
-        ' Only the download below depends on the credentials; this value is not used later in the
-        ' method.
-        Dim tempFolder As String = HashFromText(pswd & tail)
-
         deleteFile(local)
+
 
         Try
             Using web As New WebClient
