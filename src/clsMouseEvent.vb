@@ -147,7 +147,6 @@ Public Class clsMouseEvent
                     Dim mouseFlag As Boolean = True
 
                     Do While mouseFlag
-
                         ' Ends as soon as any button is down, including one already held when the
                         ' command starts. No release is awaited.
                         If (System.Windows.Forms.Control.MouseButtons And Windows.Forms.MouseButtons.Left) = MouseButtons.Left Then

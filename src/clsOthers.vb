@@ -163,7 +163,6 @@ Public Class clsOthers
                     Dim value As String = frmBrowser.getSource(cmds(1))
                     clsParent.setValue(varName, value)
 
-
                     ret = "○ - 成功 " & cmds(0) & " " & cmds(1)
 
                 Case "download", "ダウンロード"

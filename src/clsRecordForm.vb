@@ -14,7 +14,6 @@ Public Class clsRecordForm
         ' Any exception, such as a missing argument, ends the command with a × line.
         Try
             Select Case cmds(0)
-
                 Case "記録", "record"   '記録
 
                     Dim strData As String = ""

@@ -307,7 +307,6 @@ Public Class clsTCPIP
                     ' empty array and an empty Base64 string.
                     Dim bs As Byte() = New Byte(fs.Length - 1) {}
                     fs.Read(bs, 0, fs.Length)
-
                     fs.Close()
 
                     tcpcmd = Convert.ToBase64String(bs)

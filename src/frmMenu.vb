@@ -183,7 +183,6 @@ Public Class frmMenu
         '常に手前に表示
         keyPos = If(language <> "jpn", "always_top", "常に手前に表示")
         keyTitle = If(language <> "jpn", "yes", "○")
-
         If frmParent.getCompassValue(keyPos) = keyTitle Then
             Me.TopMost = True
             frmChild.TopMost = True

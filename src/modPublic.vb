@@ -284,7 +284,6 @@ Module modPublic
 
         deleteFile(local)
 
-
         Try
             Using web As New WebClient
                 web.Credentials = New NetworkCredential(user, pswd)
