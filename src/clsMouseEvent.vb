@@ -12,9 +12,6 @@ Public Class clsMouseEvent
     Implements IDisposable
 
 #Region "参照 API"
-    'メディアタイマー基準時刻取得
-    Private Declare Function timeGetTime Lib "winmm.dll" () As UInteger
-
     'スリープ（指定された時間の間、実行を停止する）
     Private Declare Sub Sleep Lib "kernel32" (ByVal dwMilliseconds As Integer)
     '引数
